@@ -19,7 +19,6 @@ Partial Public Class InitForm
 
             DataGridView1.Rows.Clear()
             If FileExists(TextBox1.Text) Then
-                My.Settings.Recentfiles = TextBox1.Text
                 If My.Settings.Recentfiles.IndexOf(TextBox1.Text) = -1 Then
                     AddRecentfiles(TextBox1.Text)
                 End If

@@ -198,4 +198,43 @@ Partial Public Class InitForm
     ''' Declare inside a class is always Shared, so it can be called without a form instance.
     ''' </summary>
     Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Long, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) As Long
+    ''' <summary>
+    ''' The open dialog's filter (1-based) that holds the file in TextBox1, else the last one, "All Files".
+    ''' </summary>
+    Private Function GetFilterIndex() As Integer
+        Dim myFilters() As String = Split(GManagedFiles, "|")
+        Dim i As Integer
+        For i = 1 To UBound(myFilters) Step 2
+            For Each myPattern As String In Split(myFilters(i), ";")
+                If LCase(GetFileNameFromPath(TextBox1.Text)) Like LCase(myPattern) Then Return (i + 1) / 2
+            Next
+        Next
+        Return (UBound(myFilters) + 1) / 2
+    End Function
+
+    ''' <summary>
+    ''' Puts the file first in the recent files list, which keeps at most MAX_RECENT files.
+    ''' </summary>
+    Private Sub AddRecentfiles(ByVal myFile As String)
+        ToolStripComboBox1.Items.Insert(0, myFile)
+        While ToolStripComboBox1.Items.Count > MAX_RECENT
+            ToolStripComboBox1.Items.RemoveAt(MAX_RECENT)
+        End While
+        My.Settings.Recentfiles = Join(ToolStripComboBox1.Items.Cast(Of String).ToArray, ";")
+    End Sub
+
+    ''' <summary>
+    ''' Lists the TMs a correction can be saved to, with the stored default selected.
+    ''' </summary>
+    Private Sub SetDefaultTM()
+        Dim myDefaultTM As Integer = My.Settings.DefaultTM
+        Dim myTmToSave() As String = myGetAllTMToSave()
+        Dim index As Integer = 0
+        ComboBoxDefaultTM.Items.Clear()
+        While Not myTmToSave(index) Is Nothing
+            ComboBoxDefaultTM.Items.Add(myTmToSave(index))
+            index += 1
+        End While
+        If myDefaultTM < ComboBoxDefaultTM.Items.Count Then ComboBoxDefaultTM.SelectedIndex = myDefaultTM
+    End Sub
 End Class

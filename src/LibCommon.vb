@@ -292,7 +292,7 @@ handler:
                                            GLicense & "&V=" & GVersion
 
         Dim myTranslator As String = CStr(My.Settings.Translator)
-        If My.Settings.Translator = GTranslator.GOOGLE Then
+        If My.Settings.Translator = TranslatorChoice.GoogleTranslate Then
             myTranslator = myTranslator & My.Settings.TranslatorVersion
         End If
 

@@ -366,7 +366,9 @@ Module ModuleDOS
             ' Launch Interactive JalvaRio
 
             ' remove console when simple click
+            On Error Resume Next   ' no kernel32 under Mono
             FreeConsole()
+            On Error GoTo 0
 
             myLicense = New License
             myKeyForm = New KeyForm

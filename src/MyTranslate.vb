@@ -533,8 +533,8 @@ Module MyTranslate
     ''' </summary>
     Public Function GetFileNameFromPath(ByVal sPath As String) As String
         ' InStrRev gives 0 when there is no backslash, so the whole string is returned.
-        ' "C:\a\b.doc" gives "b.doc". Forward slashes are not treated as separators.
-        GetFileNameFromPath = Right(sPath, Len(sPath) - InStrRev(sPath, "\"))
+        ' "C:\a\b.doc" gives "b.doc". "/" counts as a separator too.
+        GetFileNameFromPath = Right(sPath, Len(sPath) - Max(InStrRev(sPath, "\"), InStrRev(sPath, "/")))
     End Function
 
     ''' <summary>
@@ -543,7 +543,7 @@ Module MyTranslate
     Public Function GetPathFromPath(ByVal sPath As String) As String
         ' Keeps the trailing backslash: "C:\a\b.doc" gives "C:\a\". Without a backslash the result
         ' is empty.
-        GetPathFromPath = Left(sPath, InStrRev(sPath, "\"))
+        GetPathFromPath = Left(sPath, Max(InStrRev(sPath, "\"), InStrRev(sPath, "/")))
     End Function
 
     ''' <summary>
@@ -701,7 +701,7 @@ Module MyTranslate
                 Call MyTranslationInit()
                 Call PowerPointTranslator.MyPptTranslation(FileToTranslate, Improve)
 
-            Case "odt", "ods"
+            Case "odt", "ods", "odp"
                 Call MyTranslationInit()
                 Call OdfTranslation.MyOdfTranslation(FileToTranslate, Improve)
 

@@ -3,35 +3,14 @@ Module WordFileTranslator
     Public pptxmlApp As Object
     Public Sub MyWordTranslation(ByVal FileToTranslate As String, Optional ByVal Improve As Boolean = False)
 
-        Dim Start As Long
-        Dim Finish As Long
-        Dim TradFromTranslator As String
-
-        Dim WStEnd As Boolean
-
-        Dim nbField As Integer
         Dim nbSourceField As Integer
-        Dim MyCurrentIndex As Integer
-        Dim TextAvant As String
-
-        Dim dataString As String
-        Dim ImprovedString As String
-
-        Dim MySegment As String
-
-        Dim TradIntermediate As Boolean
-        Dim WAllStrings() As String
 
         Dim UStatus As String
 
         SEGMENTS_TAGS = "w:p,w:tab,w:br"
         FRAGMENTS_TAGS = "w:t"
 
-        TradFromTranslator = ""
-
         Dim sourceDoc As Object
-
-        TradIntermediate = False
 
         UStatus = "OK"
 
@@ -161,250 +140,11 @@ Opening:
 
             nbSourceField = InsertImprovementAndCacheBeforeTranslation(0, 0)
 
-            nbField = 1
+            UStatus = MyEngineTranslation(nbSourceField, myFromLanguage, myToLanguage)
 
-            TextAvant = ""
+            If UStatus = "KO" Then GoTo fin_err
 
-            dataString = ""
-
-            MyCurrentIndex = 1
-
-            While nbField <= nbSourceField
-
-                Application.DoEvents()
-
-                ' Cancel by user
-                If GCancel Then
-
-                    UStatus = "CANCELED"
-
-                    GoTo fin_close
-
-                End If
-
-                MySegment = ExtractDisplayed(AllStrings(nbField - 1), Start, Finish)
-
-                If TextAvant = "" And WStEnd = False Then
-
-                    If MySegment = "" Then
-
-                        WStEnd = True
-
-                    Else
-
-                        Select Case My.Settings.Translator
-
-                            Case TranslatorChoice.GoogleTranslate
-
-                                Select Case My.Settings.TranslatorVersion
-
-                                    Case GoogleTranslatorVersion.OneTranslation
-
-                                        TextAvant = MySegment
-
-                                    Case GoogleTranslatorVersion.MultipleTranslation
-
-                                        TextAvant = "q=" & System.Web.HttpUtility.UrlEncode(MySegment, System.Text.Encoding.UTF8)
-
-                                End Select
-
-                            Case TranslatorChoice.MicrosoftTranslator
-
-                                TextAvant = My.Settings.MSSeparator & MySegment & My.Settings.MSSeparator2
-
-                            Case TranslatorChoice.LecTranslator
-
-                                TextAvant = StrReverse(MySegment)
-
-                        End Select
-
-                    End If
-
-
-                Else
-
-
-                    Select Case My.Settings.Translator
-
-                        Case TranslatorChoice.GoogleTranslate
-
-                            Select Case My.Settings.TranslatorVersion
-
-                                Case GoogleTranslatorVersion.OneTranslation
-
-                                    TradFromTranslator = TextAvant & GetGoogleSeparator(myFromLanguage) & MySegment
-
-                                Case GoogleTranslatorVersion.MultipleTranslation
-
-                                    TradFromTranslator = TextAvant & "&q=" & System.Web.HttpUtility.UrlEncode(MySegment)
-
-                            End Select
-
-                        Case TranslatorChoice.MicrosoftTranslator
-
-                            TradFromTranslator = TextAvant & My.Settings.MSSeparator & MySegment & My.Settings.MSSeparator2
-
-                        Case TranslatorChoice.LecTranslator
-
-                            TradFromTranslator = TextAvant & "<br>____<br>" & StrReverse(MySegment)
-
-                    End Select
-
-                    If TraductionItermediaire(MyCurrentIndex, Len(TradFromTranslator)) Then
-
-                        TradIntermediate = True
-
-                        WaitBoxMessage("Intermediate Translation......")
-
-                        Try
-
-                            If dataString = "" Then
-
-                                dataString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
-
-                                If myTranslationError Then
-
-                                    GoTo fin_err
-
-                                End If
-
-
-                            Else
-
-                                ImprovedString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
-
-                                If myTranslationError Then
-
-                                    GoTo fin_err
-
-                                End If
-
-                                Select Case My.Settings.Translator
-
-                                    Case TranslatorChoice.GoogleTranslate
-
-                                        dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                                    Case TranslatorChoice.MicrosoftTranslator
-
-                                        dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                                    Case TranslatorChoice.LecTranslator
-
-                                        dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                                End Select
-
-                            End If
-
-                        Catch ex As Exception
-
-                            GoTo fin_err
-
-                        End Try
-
-                        TextAvant = ""
-
-                        MyCurrentIndex = 0
-
-                        WStEnd = False
-
-                    Else
-
-                        TextAvant = TradFromTranslator
-
-                    End If
-
-                End If
-
-                If nbField Mod 100 = 0 Or nbField = nbSourceField Then
-
-                    WaitBoxMessage("Step 1: Word file reading: " & nbField & "/" & nbSourceField)
-
-                End If
-
-                If Not TradIntermediate Then
-
-                    nbField = nbField + 1
-
-                Else
-
-                    TradIntermediate = False
-
-                End If
-
-                MyCurrentIndex = MyCurrentIndex + 1
-
-            End While
-
-            If TextAvant <> "" Then
-
-                WaitBoxMessage("Final Translation......")
-
-                Try
-
-                    If dataString = "" Then
-
-                        dataString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
-
-                        If myTranslationError Then
-
-                            GoTo fin_err
-
-                        End If
-
-                    Else
-
-                        ImprovedString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
-
-                        If myTranslationError Then
-
-                            GoTo fin_err
-
-                        End If
-
-
-                        Select Case My.Settings.Translator
-
-                            Case TranslatorChoice.GoogleTranslate
-
-                                dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                            Case TranslatorChoice.MicrosoftTranslator
-
-                                dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                            Case TranslatorChoice.LecTranslator
-
-                                dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
-
-                        End Select
-
-                    End If
-
-                Catch ex As Exception
-
-                    myBugMsgBox(ex.Message)
-
-                    GoTo fin_err
-
-                End Try
-
-            End If
-
-            If Right(dataString, 4) = "____" Then
-
-                dataString = dataString & "<br>"
-
-            End If
-
-            WAllStrings = Split(dataString, GetReadSeparator(myFromLanguage))
-
-            For nbField = 0 To WAllStrings.Length - 1
-
-                tString(nbField) = WAllStrings(nbField)
-
-            Next nbField
+            If UStatus = "CANCELED" Then GoTo fin_close
 
             InsertImprovementAfterTranslation(0, 0)
 
@@ -485,6 +225,297 @@ fin_close:
         sourceDoc = Nothing
 
 fin:
+
+        MyEndTranslation(FileToTranslate, UStatus)
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Sends AllStrings(0 .. nbSourceField - 1) to the engine in packets and puts the results in
+    ''' tString. Returns the status: OK, KO or CANCELED.
+    ''' </summary>
+    Public Function MyEngineTranslation(ByVal nbSourceField As Integer, ByVal myFromLanguage As String, ByVal myToLanguage As String) As String
+
+        Dim Start As Long
+        Dim Finish As Long
+        Dim TradFromTranslator As String
+        Dim WStEnd As Boolean
+        Dim nbField As Integer
+        Dim MyCurrentIndex As Integer
+        Dim TextAvant As String
+        Dim dataString As String
+        Dim ImprovedString As String
+        Dim MySegment As String
+        Dim TradIntermediate As Boolean
+        Dim WAllStrings() As String
+
+        Dim UStatus As String = "OK"
+
+        TradFromTranslator = ""
+        TradIntermediate = False
+
+        nbField = 1
+
+        TextAvant = ""
+
+        dataString = ""
+
+        MyCurrentIndex = 1
+
+        While nbField <= nbSourceField
+
+            Application.DoEvents()
+
+            ' Cancel by user
+            If GCancel Then
+
+                UStatus = "CANCELED"
+
+                GoTo fin_close
+
+            End If
+
+            MySegment = ExtractDisplayed(AllStrings(nbField - 1), Start, Finish)
+
+            If TextAvant = "" And WStEnd = False Then
+
+                If MySegment = "" Then
+
+                    WStEnd = True
+
+                Else
+
+                    Select Case My.Settings.Translator
+
+                        Case TranslatorChoice.GoogleTranslate
+
+                            Select Case My.Settings.TranslatorVersion
+
+                                Case GoogleTranslatorVersion.OneTranslation
+
+                                    TextAvant = MySegment
+
+                                Case GoogleTranslatorVersion.MultipleTranslation
+
+                                    TextAvant = "q=" & System.Web.HttpUtility.UrlEncode(MySegment, System.Text.Encoding.UTF8)
+
+                            End Select
+
+                        Case TranslatorChoice.MicrosoftTranslator
+
+                            TextAvant = My.Settings.MSSeparator & MySegment & My.Settings.MSSeparator2
+
+                        Case TranslatorChoice.LecTranslator
+
+                            TextAvant = StrReverse(MySegment)
+
+                    End Select
+
+                End If
+
+
+            Else
+
+
+                Select Case My.Settings.Translator
+
+                    Case TranslatorChoice.GoogleTranslate
+
+                        Select Case My.Settings.TranslatorVersion
+
+                            Case GoogleTranslatorVersion.OneTranslation
+
+                                TradFromTranslator = TextAvant & GetGoogleSeparator(myFromLanguage) & MySegment
+
+                            Case GoogleTranslatorVersion.MultipleTranslation
+
+                                TradFromTranslator = TextAvant & "&q=" & System.Web.HttpUtility.UrlEncode(MySegment)
+
+                        End Select
+
+                    Case TranslatorChoice.MicrosoftTranslator
+
+                        TradFromTranslator = TextAvant & My.Settings.MSSeparator & MySegment & My.Settings.MSSeparator2
+
+                    Case TranslatorChoice.LecTranslator
+
+                        TradFromTranslator = TextAvant & "<br>____<br>" & StrReverse(MySegment)
+
+                End Select
+
+                If TraductionItermediaire(MyCurrentIndex, Len(TradFromTranslator)) Then
+
+                    TradIntermediate = True
+
+                    WaitBoxMessage("Intermediate Translation......")
+
+                    Try
+
+                        If dataString = "" Then
+
+                            dataString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
+
+                            If myTranslationError Then
+
+                                GoTo fin_err
+
+                            End If
+
+
+                        Else
+
+                            ImprovedString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
+
+                            If myTranslationError Then
+
+                                GoTo fin_err
+
+                            End If
+
+                            Select Case My.Settings.Translator
+
+                                Case TranslatorChoice.GoogleTranslate
+
+                                    dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                                Case TranslatorChoice.MicrosoftTranslator
+
+                                    dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                                Case TranslatorChoice.LecTranslator
+
+                                    dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                            End Select
+
+                        End If
+
+                    Catch ex As Exception
+
+                        GoTo fin_err
+
+                    End Try
+
+                    TextAvant = ""
+
+                    MyCurrentIndex = 0
+
+                    WStEnd = False
+
+                Else
+
+                    TextAvant = TradFromTranslator
+
+                End If
+
+            End If
+
+            If nbField Mod 100 = 0 Or nbField = nbSourceField Then
+
+                WaitBoxMessage("Step 1: Word file reading: " & nbField & "/" & nbSourceField)
+
+            End If
+
+            If Not TradIntermediate Then
+
+                nbField = nbField + 1
+
+            Else
+
+                TradIntermediate = False
+
+            End If
+
+            MyCurrentIndex = MyCurrentIndex + 1
+
+        End While
+
+        If TextAvant <> "" Then
+
+            WaitBoxMessage("Final Translation......")
+
+            Try
+
+                If dataString = "" Then
+
+                    dataString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
+
+                    If myTranslationError Then
+
+                        GoTo fin_err
+
+                    End If
+
+                Else
+
+                    ImprovedString = MyTranslate.CommonTranslation(TextAvant, myFromLanguage, myToLanguage)
+
+                    If myTranslationError Then
+
+                        GoTo fin_err
+
+                    End If
+
+
+                    Select Case My.Settings.Translator
+
+                        Case TranslatorChoice.GoogleTranslate
+
+                            dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                        Case TranslatorChoice.MicrosoftTranslator
+
+                            dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                        Case TranslatorChoice.LecTranslator
+
+                            dataString = dataString & GetReadSeparator(myFromLanguage) & ImprovedString
+
+                    End Select
+
+                End If
+
+            Catch ex As Exception
+
+                myBugMsgBox(ex.Message)
+
+                GoTo fin_err
+
+            End Try
+
+        End If
+
+        If Right(dataString, 4) = "____" Then
+
+            dataString = dataString & "<br>"
+
+        End If
+
+        WAllStrings = Split(dataString, GetReadSeparator(myFromLanguage))
+
+        For nbField = 0 To WAllStrings.Length - 1
+
+            tString(nbField) = WAllStrings(nbField)
+
+        Next nbField
+
+        Return UStatus
+
+fin_err:
+
+        Return "KO"
+
+fin_close:
+
+        Return UStatus
+
+    End Function
+
+    ''' <summary>
+    ''' Sets GStatus and the directory count, and writes the console line, at the end of a translation.
+    ''' </summary>
+    Public Sub MyEndTranslation(ByVal FileToTranslate As String, ByVal UStatus As String)
 
         If GCancel And GInteractiveMode Then
 

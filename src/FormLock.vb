@@ -1,0 +1,3 @@
+Public Class FormLock
+
+End Class

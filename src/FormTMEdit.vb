@@ -1,0 +1,3 @@
+Public Class FormTMEdit
+
+End Class
