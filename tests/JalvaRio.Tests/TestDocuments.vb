@@ -37,6 +37,12 @@ Module TestDocuments
         Settings.TranslateNumbers = False
         Settings.AppendImprovements = False
         Settings.DefaultTM = 0
+        GAdvanced_InitialTag = Settings.Advanced_InitialTag
+        GAdvanced_FinalTag = Settings.Advanced_FinalTag
+        GGoogleClientKeyId = ""
+        GMicrosoftClientAppId = ""
+        ' The web services stand-in that .ci/run starts (stubs/WebServices)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:8118")
         Return myDir
     End Function
 
