@@ -12,7 +12,7 @@ if [ "$1" = stop ]; then
 fi
 mkdir -p certs
 if [ ! -f certs/server.pfx ]; then
-    openssl req -x509 -newkey rsa:2048 -nodes -keyout certs/ca.key -out certs/ca.crt -days 3650 -subj "/CN=JalvaRio stand-in CA" 2>/dev/null
+    openssl req -x509 -newkey rsa:2048 -nodes -keyout certs/ca.key -out certs/ca.crt -days 3650 -subj "/CN=JalvaRio stand-in CA $(date +%s%N)" 2>/dev/null
     openssl req -newkey rsa:2048 -nodes -keyout certs/server.key -out certs/server.csr -subj "/CN=www.googleapis.com" 2>/dev/null
     printf 'subjectAltName=DNS:www.googleapis.com,DNS:datamarket.accesscontrol.windows.net,DNS:api.microsofttranslator.com,DNS:translate.google.com,DNS:www.vendor-site.example\nextendedKeyUsage=serverAuth\n' > certs/ext.cnf
     openssl x509 -req -in certs/server.csr -CA certs/ca.crt -CAkey certs/ca.key -CAcreateserial -out certs/server.crt -days 3650 -extfile certs/ext.cnf 2>/dev/null
