@@ -146,7 +146,7 @@ myErr:
 
     End Sub
 
-    Private Sub TextBoxFrom_EnterKey(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBoxFrom_EnterKey(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBoxFrom.KeyDown
         ' Rechercher
         If (e.KeyValue = Keys.Enter And e.Modifiers = Keys.None) Then
             Dim myRowIndex As Integer
@@ -194,7 +194,7 @@ myErr:
         End If
     End Sub
 
-    Private Sub ButtonReplace_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonReplace_Click(sender As Object, e As EventArgs) Handles ButtonReplace.Click
         Dim myRowIndex As Integer
         For myRowIndex = 0 To DataGridView1.Rows.Count - 1
             If InStr(DataGridView1.Item("Translated_Text", myRowIndex).Value, TextBoxFrom.Text) > 0 Then
@@ -205,7 +205,7 @@ myErr:
         Next myRowIndex
         Exit Sub
     End Sub
-    Private Sub ButtonReplaceSingle_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonReplaceSingle_Click(sender As Object, e As EventArgs) Handles ButtonReplaceSingle.Click
         Dim myRowIndex As Integer
         Dim mySelectedCellCollection As DataGridViewSelectedCellCollection = DataGridView1.SelectedCells
 
@@ -484,7 +484,7 @@ myErr:
 
     End Function
 
-    Private Sub DataGridView1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DataGridView1_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DataGridView1.EditingControlShowing
         Dim cb As ComboBox = TryCast(e.Control, ComboBox)
 
         If Not cb Is Nothing Then

@@ -463,7 +463,7 @@ Partial Public Class InitForm
         End If
     End Function
 
-    Private Sub SaveImprovement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveImprovement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveImprovement.Click
         myDisableObjects()
         SaveeditString()
         CallSaveImprovements("")
@@ -471,7 +471,7 @@ Partial Public Class InitForm
         workinprogress = False
     End Sub
 
-    Private Sub SaveImprovementAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveImprovementAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveImprovementAs.Click
         SaveeditString()
         CallSaveImprovements("As")
         workinprogress = False
@@ -525,7 +525,7 @@ Partial Public Class InitForm
 
 
 #Region "Edit Initial and Translated_Text"
-    Private Sub TextBoxFrom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBoxFrom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxFrom.TextChanged
         Dim i As Integer = 0
         GSearch = 0
         While i < DataGridView1.Rows.Count
@@ -550,7 +550,7 @@ Partial Public Class InitForm
         TextBoxFrom.Font = New System.Drawing.Font(TextBoxFrom.Font, TextBoxFrom.Font.Style Or FontStyle.Bold)
     End Sub
 
-    Private Sub InitialTextFrom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitialTextFrom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InitialTextFrom.TextChanged
         Dim i As Integer = 0
         GInitialSearch = 0
         While i < DataGridView1.Rows.Count

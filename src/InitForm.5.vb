@@ -14,7 +14,7 @@ Partial Public Class InitForm
     ''' directions. An empty search text makes InStr return 1, so every visible row counts as a
     ''' match.
     ''' </summary>
-    Private Sub InitialTextFrom_Click(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub InitialTextFrom_Click(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles InitialTextFrom.KeyDown
         ' find the text in datagrid
         ' not visible rows are not searched
         If e.KeyValue = 13 And e.Modifiers = Keys.None Then
@@ -103,7 +103,7 @@ Partial Public Class InitForm
         Return My.Settings.UserName
     End Function
 
-    Private Sub ButtonValidateUserName_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonValidateUserName_Click(sender As System.Object, e As System.EventArgs) Handles ButtonValidateUserName.Click
         Dim Reponse2 As MsgBoxResult = MsgBox("Confim New Username: " & TextBoxUserName.Text & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo)
         If Reponse2 = MsgBoxResult.No Then
             ' Answering No puts the saved name back into the text box.
@@ -455,7 +455,7 @@ Suite:
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBoxPriorityLayout_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxPriorityLayout_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxPriorityLayout.CheckedChanged
         My.Settings.PriorityLayout = CheckBoxPriorityLayout.Checked
         ' Turning PriorityLayout off also clears FragmentOnly. Setting Checked from code does not
         ' raise Click, so FragmentOnly is saved here explicitly.
@@ -472,7 +472,7 @@ Suite:
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBoxAppendImprovements_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxAppendImprovements_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxAppendImprovements.CheckedChanged
         My.Settings.AppendImprovements = CheckBoxAppendImprovements.Checked
         My.Settings.Save()
     End Sub

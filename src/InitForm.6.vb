@@ -475,7 +475,7 @@ Partial Public Class InitForm
 
     End Sub
 
-    Private Sub DataGridView1_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
+    Private Sub DataGridView1_RowPostPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
         Dim indexStr As String = (e.RowIndex + 1).ToString
 
         Dim textSize As SizeF = e.Graphics.MeasureString(indexStr, Me.Font)
@@ -530,7 +530,7 @@ Partial Public Class InitForm
 
     End Sub
 
-    Private Sub DataGridView1_CellMouseEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellMouseEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellMouseEnter
         Dim Tgt As String
         If e.ColumnIndex = 2 Then
             ' Row -1 is the column header.

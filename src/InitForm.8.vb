@@ -171,7 +171,7 @@ Partial Public Class InitForm
 
     End Sub
 
-    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         Dim myCellState As Integer
         myCellState = DataGridView1.CurrentCell.ColumnIndex
         Select Case myCellState
@@ -385,20 +385,20 @@ Partial Public Class InitForm
         End Select
     End Sub
 
-    Private Sub ButtonAlert_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonAlert_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAlert.MouseHover
         ' The tooltip stays for 3000 ms.
         ToolTipAlert.Show(Galertmessage, ButtonAlert, 3000)
     End Sub
 
-    Private Sub ButtonAlert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonAlert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAlert.Click
         myWarningMsgBox(Galertmessage)
     End Sub
 
-    Private Sub ButtonMessage_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonMessage_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMessage.MouseHover
         ToolTipAlert.Show(Gmessage, ButtonMessage, 3000)
     End Sub
 
-    Private Sub ButtonMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMessage.Click
         myInfoMsgBox(Gmessage)
     End Sub
 

@@ -13,7 +13,7 @@ Partial Public Class InitForm
     ''' Expands every row and gives segment rows the down arrow. The loop depends on editString
     ''' holding -1 after the last used row; without that sentinel it runs past the grid.
     ''' </summary>
-    Private Sub ButtonAllUnGroup_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonAllUnGroup_Click(sender As Object, e As EventArgs) Handles ButtonAllUnGroup.Click
         Dim i As Integer = 0
 
         While editString(i) <> -1
@@ -39,7 +39,7 @@ Partial Public Class InitForm
     ''' Collapses the grid to segment rows only and hides the rest. It relies on the same -1
     ''' sentinel as the expand handler.
     ''' </summary>
-    Private Sub ButtonAllGroup_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonAllGroup_Click(sender As Object, e As EventArgs) Handles ButtonAllGroup.Click
         Dim i As Integer = 0
 
         While editString(i) <> -1
@@ -64,7 +64,7 @@ Partial Public Class InitForm
         End While
     End Sub
 
-    Private Sub ComboBoxDefaultTM_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub ComboBoxDefaultTM_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBoxDefaultTM.SelectedIndexChanged
         ' The setting stores the index, not the text, so reordering the combo items changes which
         ' TM a saved value selects.
         My.Settings.DefaultTM = Me.ComboBoxDefaultTM.SelectedIndex
@@ -75,7 +75,7 @@ Partial Public Class InitForm
     ''' Controls are disabled first, so every exit path, including declining the overwrite prompt,
     ''' must call myEnableObjects or the form stays locked.
     ''' </summary>
-    Private Sub ButtonSaveWork_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonSaveWork_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSaveWork.Click
 
         Call myDisableObjects()
         ' SaveeditString runs before the overwrite question, so it still takes effect when the
@@ -108,7 +108,7 @@ Partial Public Class InitForm
 
     End Sub
 
-    Private Sub ButtonResumeWork_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonResumeWork_Click(sender As System.Object, e As System.EventArgs) Handles ButtonResumeWork.Click
         Dim cLanguage As String
 
         If FileExists(GetSaveWorkFileFromFile(TextBox1.Text)) Then
@@ -165,7 +165,7 @@ Partial Public Class InitForm
     ''' <summary>
     ''' When no local TM file exists, nothing happens and no message is shown.
     ''' </summary>
-    Private Sub ButtonResetLocalTM_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonResetLocalTM_Click(sender As System.Object, e As System.EventArgs) Handles ButtonResetLocalTM.Click
 
         If FileExists(GetLocalFileFromFile(TextBox1.Text)) Then
             If MsgBox("Confirm Reset Local TM", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub

@@ -237,4 +237,72 @@ Partial Public Class InitForm
         End While
         If myDefaultTM < ComboBoxDefaultTM.Items.Count Then ComboBoxDefaultTM.SelectedIndex = myDefaultTM
     End Sub
+    ''' <summary>
+    ''' Joins the translation worker, fills every control from the settings and passes the licence
+    ''' gate: without a licence the window stays disabled behind the licence dialog.
+    ''' </summary>
+    Private Sub InitForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        AddHandler wrkDeploy.DoWork, AddressOf wrk_DoWork
+        AddHandler wrkDeploy.ProgressChanged, AddressOf wrk_ProgressChanged
+        AddHandler wrkDeploy.RunWorkerCompleted, AddressOf wrk_RunWorkerCompleted
+
+        Dim myLicenseOk As Boolean = JalvaRioInitialisation()
+
+        Advanced_InitialTag.Text = GAdvanced_InitialTag
+        Advanced_FinalTag.Text = GAdvanced_FinalTag
+        TextBoxGooglebiletters.Text = My.Settings.biletters
+        GoogleClientKeyId.Text = GGoogleClientKeyId
+        GoogleV2packetsize.Value = My.Settings.GoogleV2packetsize
+        GoogleWebpacketsize.Value = My.Settings.GoogleWebpacketsize
+        GoogleV2packetsizetextvalue.Text = GoogleV2packetsize.Value.ToString
+        GoogleWebpacketsizetextvalue.Text = GoogleWebpacketsize.Value.ToString
+        ComboBoxGoogleTranslatorVersion.SelectedIndex = My.Settings.TranslatorVersion
+        MicrosoftClientAppId.Text = GMicrosoftClientAppId
+        MSSeparator.Text = My.Settings.MSSeparator & ";" & My.Settings.MSSeparator2
+        MSpacketsize.Value = My.Settings.MSpacketsize
+        MSpacketsizetextvalue.Text = MSpacketsize.Value.ToString
+        TextBoxMSbiletters.Text = My.Settings.MSbiletters
+        XmlSegments.Text = My.Settings.XmlSegments
+        XmlFragments.Text = My.Settings.XmlFragments
+        CheckBoxXmlPPt.Checked = My.Settings.XMLPpt
+        CheckBoxPPTTranslateComments.Checked = My.Settings.PPTTranslateComments
+        CheckBoxPPTTranslateDiagrams.Checked = My.Settings.PPTTranslateDiagrams
+        CheckBoxPPTTranslateCharts.Checked = My.Settings.PPTTranslateCharts
+        CheckBoxPPTTranslateSlideMasters.Checked = My.Settings.PPTTranslateSlideMasters
+        CheckBoxPPTTranslateSlideLayouts.Checked = My.Settings.PPTTranslateSlideLayouts
+        CheckBoxExcelTranslateComments.Checked = My.Settings.ExcelTranslateComments
+        CheckBoxExcelTranslateDiagrams.Checked = My.Settings.ExcelTranslateDiagrams
+        CheckBoxExcelTranslateCharts.Checked = My.Settings.ExcelTranslateCharts
+        CheckBoxExcelTranslateDrawings.Checked = My.Settings.ExcelTranslateDrawings
+        CheckBoxDocMemoryCache.Checked = My.Settings.DocMemoryCache
+        CheckBoxTranslateNumbers.Checked = My.Settings.TranslateNumbers
+        CheckBoxAppendImprovements.Checked = My.Settings.AppendImprovements
+        CheckBoxFragmentOnly.Checked = My.Settings.FragmentOnly
+        CheckBoxPriorityLayout.Checked = My.Settings.PriorityLayout
+        CheckBoxFragmentOnly.Enabled = CheckBoxPriorityLayout.Checked
+        TextBoxUserName.Text = My.Settings.UserName
+        Advanced_TemporaryDirectory.Text = GTempDir
+        TextBoxImprovementDatabaseDir.Text = GImprovementDir
+        For Each myFile As String In Split(My.Settings.Recentfiles, ";")
+            If myFile <> "" Then ToolStripComboBox1.Items.Add(myFile)
+        Next
+        ComboBoxFilterType.SelectedIndex = 0
+        ComboBoxSortType.SelectedIndex = 0
+        ComboBoxTranslator.SelectedIndex = My.Settings.Translator
+        SetDefaultTM()
+
+        ButtonAlert.Visible = (Galertmessage <> "")
+        ButtonMessage.Visible = (Gmessage <> "")
+
+        If Not myLicenseOk Then
+            Me.Enabled = False
+            If GLicenseKoCause = "expired" Then
+                Dim myNag As New RenewLicense
+                myNag.Visible = True
+            Else
+                myLicense.Visible = True
+            End If
+        End If
+    End Sub
+
 End Class

@@ -254,7 +254,7 @@ Partial Public Class InitForm
         Loop
     End Sub
 
-    Private Sub InitialSizeUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitialSizeUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InitialSizeUp.Click
         ' Sorting is skipped on an empty grid.
         If DataGridView1.Rows.Count > 0 Then
             ' The sort rebuilds the row order from the grid, so edits must be stored first or they
@@ -264,20 +264,20 @@ Partial Public Class InitForm
         End If
     End Sub
 
-    Private Sub InitialSizeDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitialSizeDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InitialSizeDown.Click
         If DataGridView1.Rows.Count > 0 Then
             SaveeditString()
             GenericSort("Initial_Text", "desc")
         End If
     End Sub
 
-    Private Sub TargetSizeUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TargetSizeUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetSizeUp.Click
         If DataGridView1.Rows.Count > 0 Then
             SaveeditString()
             GenericSort("Translated_Text", "asc")
         End If
     End Sub
-    Private Sub TargetSizeDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TargetSizeDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TargetSizeDown.Click
         If DataGridView1.Rows.Count > 0 Then
             SaveeditString()
             GenericSort("Translated_Text", "desc")
@@ -448,12 +448,12 @@ Partial Public Class InitForm
         'DisplayImprovementList reconstructs list of improvable segments.
         '                 Should be called every time editString is altered . 
     End Sub
-    Private Sub ComboBoxFilterType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxFilterType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxFilterType.SelectedIndexChanged
         ' Filtering clears the grid, so edits are saved first.
         SaveeditString()
         FilterSegments()
     End Sub
-    Private Sub ButtonImprovementReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonImprovementReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonImprovementReset.Click
         SaveeditString()
         ' Resets both combo boxes to their first entries before refiltering.
         ComboBoxFilterType.SelectedIndex = 0

@@ -6,10 +6,9 @@
 set -e
 cd "$(dirname "$0")"
 PORT=${PORT:-8118}
-if [ "$1" = stop ]; then
-    [ -f webservices.pid ] && kill "$(cat webservices.pid)" 2>/dev/null; rm -f webservices.pid
-    exit 0
-fi
+[ -f webservices.pid ] && kill "$(cat webservices.pid)" 2>/dev/null && sleep 0.5
+rm -f webservices.pid
+[ "$1" = stop ] && exit 0
 mkdir -p certs
 if [ ! -f certs/server.pfx ]; then
     openssl req -x509 -newkey rsa:2048 -nodes -keyout certs/ca.key -out certs/ca.crt -days 3650 -subj "/CN=JalvaRio stand-in CA $(date +%s%N)" 2>/dev/null

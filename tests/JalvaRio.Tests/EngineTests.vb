@@ -78,10 +78,12 @@ Public Class EngineTests
     Public Sub CommandLineLogsItsLicenceProblem()
         Dim myDir As String = NewWorkDir()
         File.WriteAllText(myDir & "note.txt", "Hello world")
-        Dim myInfo As New ProcessStartInfo("mono", """" & GetType(LockFile).Assembly.Location & """ -document " & myDir & "note.txt -from en -to es -memory " & myDir & " -logfilename " & myDir & "log.txt")
+        Dim myInfo As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "JalvaRio.exe") & """ -document " & myDir & "note.txt -from en -to es -memory " & myDir & " -logfilename " & myDir & "log.txt")
         myInfo.UseShellExecute = False
+        myInfo.RedirectStandardOutput = True
         myInfo.EnvironmentVariables("http_proxy") = "http://127.0.0.1:8118"
         Using myProcess As Process = Process.Start(myInfo)
+            myProcess.StandardOutput.ReadToEnd()
             Assert.True(myProcess.WaitForExit(60000))
         End Using
 

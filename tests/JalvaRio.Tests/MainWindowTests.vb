@@ -1,0 +1,130 @@
+''' <summary>
+''' The main window driven as a user does: fields set, buttons clicked, the worker let finish.
+''' </summary>
+Public Class MainWindowTests
+    Implements IDisposable
+
+    Private ReadOnly myDir As String = NewWorkDir()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    Private Function NewNote(ByVal ParamArray lines() As String) As String
+        File.WriteAllText(myDir & "note.txt", String.Join(vbCrLf, lines))
+        Return myDir & "note.txt"
+    End Function
+
+    <Fact>
+    Public Sub LicenceGateKeepsTheWindowDisabledUntilCancel()
+        OpenMainWindow(myDir)
+        Assert.False(myInitForm.Enabled)
+        Assert.True(myLicense.Visible)
+
+        myLicense.Cancel.PerformClick()
+
+        Assert.True(myInitForm.Enabled)
+        Assert.Equal(1, DEMO_VERSION)
+        Assert.EndsWith("(DEMO VERSION)", myInitForm.Text)
+        Assert.Equal(2, Settings.Translator)
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is FormDemoVersionInfo)
+    End Sub
+
+    <Fact>
+    Public Sub StartTranslatesAndFillsTheGridStatisticsAndLog()
+        OpenDemoWindow(myDir)
+
+        StartTranslation(NewNote("Hello world", "Good morning"))
+
+        Assert.Equal({"Hello world", "Hello world", "Good morning", "Good morning"}, GridTexts("Initial_Text"))
+        Assert.Equal(Reversed("Good morning"), GridTexts("Translated_Text")(3))
+        Assert.Equal("ENGINE", GridTexts("From")(3))
+        Assert.Equal("100%", myInitForm.LabelStatEngine.Text)
+        Assert.Equal("OK", myInitForm.ListLog.Items(0).SubItems(1).Text)
+        Assert.True(File.Exists(myDir & "fr_note.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceAllChangesEveryTranslation()
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world", "Good world"))
+
+        myInitForm.TextBoxFrom.Text = "dlrow"
+        myInitForm.TextBoxTo.Text = "mundo"
+        myInitForm.ButtonReplace.PerformClick()
+
+        Assert.Equal({Nothing, "mundo olleH", Nothing, "mundo dooG"}, GridTexts("Translated_Text"))
+    End Sub
+
+    <Fact>
+    Public Sub FilterKeepsTheMatchingSegments()
+        OpenDemoWindow(myDir)
+        myInitForm.CheckBoxPriorityLayout.Checked = False
+        StartTranslation(NewNote("Hello world", "1 234", "Good morning"))
+
+        myInitForm.ComboBoxFilterType.SelectedItem = "Numeric"
+
+        Assert.Equal({"1 234"}, GridTexts("Initial_Text"))
+        myInitForm.ButtonImprovementReset.PerformClick()
+        Assert.Equal({"Hello world", "1 234", "Good morning"}, GridTexts("Initial_Text"))
+    End Sub
+
+    <Fact>
+    Public Sub SaveToTmWritesTheEditedTranslation()
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world"))
+
+        myInitForm.DataGridView1.Item("Translated_Text", 1).Value = "Hola mundo"
+        myInitForm.SaveImprovement.PerformClick()
+
+        Dim myTM As String = File.ReadAllText(myDir & "TM/LocalTMs/en_to_fr_LocalTM_note.txt.xml")
+        Assert.Contains("<r>Hola mundo</r>", myTM)
+        Assert.Contains("<rold>(new)</rold>", myTM)
+    End Sub
+
+    <Fact>
+    Public Sub SavedWorkIsResumedInTheGrid()
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world", "Good morning"))
+        myInitForm.DataGridView1.Item("Translated_Text", 3).Value = "Buenos dias"
+
+        myInitForm.ButtonSaveWork.PerformClick()
+        myInitForm.DataGridView1.Rows.Clear()
+        myInitForm.ButtonResumeWork.PerformClick()
+
+        Assert.Equal("Buenos dias", GridTexts("Translated_Text")(3))
+        Assert.Equal(Reversed("Hello world"), GridTexts("Translated_Text")(1))
+        Assert.False(File.Exists(GetSaveWorkFileFromFile(myDir & "note.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub RebuildWritesTheEditedGridIntoTheTarget()
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world", "Good morning"))
+
+        myInitForm.DataGridView1.Item("Translated_Text", 3).Value = "Buenos dias"
+        myInitForm.ReBuildTarget.PerformClick()
+
+        Dim myLines() As String = File.ReadAllLines(myDir & "fr_note.txt")
+        Assert.Contains("Buenos dias", myLines)
+        Assert.Contains(Reversed("Hello world"), myLines)
+    End Sub
+
+    <Fact>
+    Public Sub TmPageSavesItsList()
+        OpenDemoWindow(myDir)
+        myInitForm.TabControl1.SelectTab("TM")
+        myInitForm.ComboBoxSourceLanguage.SelectedItem = "English"
+        myInitForm.ComboBoxTargetLanguage.SelectedItem = "French"
+        myInitForm.DataGridViewTM.Rows.Add(True, myDir & "one.xml", "0", "0")
+        myInitForm.DataGridViewTM.Rows.Add(False, myDir & "two.xml", "0", "0")
+
+        myInitForm.Button4.PerformClick()
+
+        Dim myList As String = File.ReadAllText(myDir & "TM/en_to_fr_TMmgt.xml")
+        Assert.Contains("<TM active=""YES"">" & myDir & "one.xml</TM>", myList)
+        Assert.Contains("<TM>" & myDir & "two.xml</TM>", myList)
+        Assert.Equal("M", myInitForm.Memory_name.Text)
+    End Sub
+
+End Class
