@@ -20,11 +20,11 @@ Module TranslateDir
         GNbFileToTranslate = 0
         GDirStatus.Clear()
 
-        ' A three-letter mask also matches longer extensions in GetFiles, so "*.doc" picks up
-        ' ".docx" and "*.xls" picks up ".xlsx".
+        ' "*.doc*" picks up ".docx" and "*.xls*" picks up ".xlsx" under Mono too, where a
+        ' three-letter mask matches only three-letter extensions.
         Select Case GOfficeVersion
             Case 11, 12, 14
-                wTypeFileToTest = Split("*.doc;*.ppt;*.od*;*.xls;*.txt;*.xml", ";")
+                wTypeFileToTest = Split("*.doc*;*.ppt*;*.od*;*.xls*;*.txt;*.xml", ";")
             Case Else
                 wTypeFileToTest = Split("*.od*;*.txt;*.xml", ";")
         End Select

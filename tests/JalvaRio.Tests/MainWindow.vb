@@ -6,6 +6,7 @@ Imports System.Threading
 Module MainWindow
 
     Private myAnswer As Windows.Forms.Timer
+    Public DialogsAnswered As Integer
 
     ''' <summary>
     ''' The window after its Load, that is behind the licence gate.
@@ -40,10 +41,14 @@ Module MainWindow
     ''' Answers every message box and question shown from now on with the given result.
     ''' </summary>
     Private Sub AnswerDialogs(ByVal result As DialogResult)
+        DialogsAnswered = 0
         myAnswer = New Windows.Forms.Timer With {.Interval = 100}
         AddHandler myAnswer.Tick, Sub()
                                       For Each myForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                          If myForm.Modal Then myForm.DialogResult = result
+                                          If myForm.Modal Then
+                                              myForm.DialogResult = result
+                                              DialogsAnswered += 1
+                                          End If
                                       Next
                                   End Sub
         myAnswer.Start()

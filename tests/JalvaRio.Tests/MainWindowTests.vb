@@ -127,4 +127,17 @@ Public Class MainWindowTests
         Assert.Equal("M", myInitForm.Memory_name.Text)
     End Sub
 
+    <Fact>
+    Public Sub OpenDocumentButtonOpensOfficeDocumentsWithoutError()
+        OpenDemoWindow(myDir)
+        For Each myFile As String In {"a.docx", "b.pptx", "c.xlsx"}
+            MakePackage(myDir & myFile, "[Content_Types].xml", "<Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""/>")
+            myInitForm.TextBox1.Text = myDir & myFile
+            myInitForm.Button5.PerformClick()
+            Application.DoEvents()
+        Next
+
+        Assert.Equal(0, DialogsAnswered)
+    End Sub
+
 End Class
