@@ -295,7 +295,8 @@ Partial Public Class InitForm
         ButtonMessage.Visible = (Gmessage <> "")
 
         If Not myLicenseOk Then
-            Me.Enabled = False
+            ' Disabled once shown: under Mono a window disabled before it shows takes no input when enabled again.
+            Me.BeginInvoke(Sub() Me.Enabled = False)
             If GLicenseKoCause = "expired" Then
                 Dim myNag As New RenewLicense
                 myNag.Visible = True

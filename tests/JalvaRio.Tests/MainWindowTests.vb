@@ -140,4 +140,32 @@ Public Class MainWindowTests
         Assert.Equal(0, DialogsAnswered)
     End Sub
 
+    <Fact>
+    Public Sub LanguageButtonsLoadTheListsFromTheServices()
+        Dim myLanguages As String = Settings.langages
+        Dim myBiletters As String = Settings.biletters
+        Dim myMSLanguages As String = Settings.MSlangages
+        Dim myMSBiletters As String = Settings.MSbiletters
+        Try
+            OpenDemoWindow(myDir)
+            myInitForm.TabControl1.SelectTab("Advanced")
+            myInitForm.TabControlTranslator.SelectTab("TabPageGoogle")
+            GGoogleClientKeyId = "my-key"
+            myInitForm.ButtonGoogleDiscoverLanguages.PerformClick()
+            Assert.Equal("en=English;es=Spanish;", Settings.langages)
+            Assert.Equal({"English", "Spanish"}, myInitForm.ComboBoxFrom.Items.Cast(Of String))
+
+            myInitForm.TabControlTranslator.SelectTab("TabPageMicrosoft")
+            GMicrosoftClientAppId = "my-consent-code"
+            myInitForm.ButtonMicrosoftCheckLanguages.PerformClick()
+            Assert.Equal("en=English;es=Spanish;", Settings.MSlangages)
+        Finally
+            Settings.langages = myLanguages
+            Settings.biletters = myBiletters
+            Settings.MSlangages = myMSLanguages
+            Settings.MSbiletters = myMSBiletters
+            Settings.Save()
+        End Try
+    End Sub
+
 End Class
