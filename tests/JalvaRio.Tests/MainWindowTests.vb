@@ -100,14 +100,14 @@ Public Class MainWindowTests
     <Fact>
     Public Sub RebuildWritesTheEditedGridIntoTheTarget()
         OpenDemoWindow(myDir)
-        StartTranslation(NewNote("Hello world", "Good morning"))
+        StartTranslation(MakePackage(myDir & "deck.odp", "content.xml", ODT_CONTENT))
 
         myInitForm.DataGridView1.Item("Translated_Text", 3).Value = "Buenos dias"
         myInitForm.ReBuildTarget.PerformClick()
 
-        Dim myLines() As String = File.ReadAllLines(myDir & "fr_note.txt")
-        Assert.Contains("Buenos dias", myLines)
-        Assert.Contains(Reversed("Hello world"), myLines)
+        Dim myResult As String = ReadPart(myDir & "fr_deck.odp", "content.xml")
+        Assert.Contains("<text:p>Buenos dias</text:p>", myResult)
+        Assert.Contains("<text:p>" & Reversed("Hello world") & "</text:p>", myResult)
     End Sub
 
     <Fact>

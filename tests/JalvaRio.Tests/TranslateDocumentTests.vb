@@ -83,4 +83,17 @@ Public Class TranslateDocumentTests
         Assert.False(File.Exists(myDir & "docs/es_es_old.txt"))
     End Sub
 
+    <Fact>
+    Public Sub DemoModeTranslatesOnlyWithTheDemoEngine()
+        Dim myDir As String = NewWorkDir()
+        File.WriteAllText(myDir & "note.txt", "Hello world")
+        DEMO_VERSION = 1
+        Settings.Translator = 0
+
+        myTranslateFile(myDir & "note.txt", True)
+
+        Assert.Equal("KO", GStatus)
+        Assert.False(File.Exists(myDir & "es_note.txt"))
+    End Sub
+
 End Class
