@@ -1,5 +1,3 @@
-Imports System.Xml
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
