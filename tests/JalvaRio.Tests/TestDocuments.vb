@@ -41,6 +41,7 @@ Module TestDocuments
         GMicrosoftClientAppId = ""
         ' The web services stand-in that .ci/run starts (stubs/WebServices)
         Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:8118")
+        Net.ServicePointManager.DefaultConnectionLimit = 20   ' as the program's App.config
         Return myDir
     End Function
 
