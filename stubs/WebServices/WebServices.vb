@@ -27,6 +27,9 @@ Module WebServices
         {"ca", "cat", "Catalan"}, {"pt", "por", "Portuguese"}, {"it", "ita", "Italian"}, {"de", "deu", "German"},
         {"gl", "glg", "Galician"}, {"ro", "ron", "Romanian"}, {"eu", "eus", "Basque"}, {"oc", "oci", "Occitan"}}
 
+    ' The pairs apertium has installed ("eng-spa"...), read once
+    Private ReadOnly InstalledPairs As New Lazy(Of String())(Function() RunApertium({"-l"}, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(p) p.Trim).ToArray)
+
     Private myCertificate As X509Certificate2
     Private ReadOnly myAccessTokens As New HashSet(Of String)
     Private ReadOnly myRefreshTokens As New HashSet(Of String)
@@ -179,10 +182,9 @@ Module WebServices
     ''' The languages that an installed apertium pair translates from, as index rows of Languages.
     ''' </summary>
     Private Function InstalledLanguages() As List(Of Integer)
-        Dim myPairs() As String = RunApertium({"-l"}, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         Dim myResult As New List(Of Integer)
         For i As Integer = 0 To Languages.GetUpperBound(0)
-            If myPairs.Any(Function(p) p.Trim.StartsWith(Languages(i, 1) & "-")) Then myResult.Add(i)
+            If InstalledPairs.Value.Any(Function(p) p.StartsWith(Languages(i, 1) & "-")) Then myResult.Add(i)
         Next
         Return myResult
     End Function
@@ -209,7 +211,7 @@ Module WebServices
     ''' </summary>
     Private Function Translate(ByVal texts As IList(Of String), ByVal source As String, ByVal target As String) As String()
         Dim myPair As String = ApertiumCode(source) & "-" & ApertiumCode(target)
-        If Not RunApertium({"-l"}, "").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Any(Function(p) p.Trim = myPair) Then
+        If Not InstalledPairs.Value.Contains(myPair) Then
             Throw New ServiceException(400, "Language pair not supported: " & source & "-" & target)
         End If
         Dim myInput As String = String.Join(vbLf, texts.Select(Function(t) If(t, "").Replace(vbCr, " ").Replace(vbLf, " ")))

@@ -37,7 +37,7 @@ Public Class MainWindowTests
         StartTranslation(NewNote("Hello world", "Good morning"))
 
         Assert.Equal({"Hello world", "Hello world", "Good morning", "Good morning"}, GridTexts("Initial_Text"))
-        Assert.Equal(Reversed("Good morning"), GridTexts("Translated_Text")(3))
+        Assert.Equal(StrReverse("Good morning"), GridTexts("Translated_Text")(3))
         Assert.Equal("ENGINE", GridTexts("From")(3))
         Assert.Equal("100%", myInitForm.LabelStatEngine.Text)
         Assert.Equal("OK", myInitForm.ListLog.Items(0).SubItems(1).Text)
@@ -93,7 +93,7 @@ Public Class MainWindowTests
         myInitForm.ButtonResumeWork.PerformClick()
 
         Assert.Equal("Buenos dias", GridTexts("Translated_Text")(3))
-        Assert.Equal(Reversed("Hello world"), GridTexts("Translated_Text")(1))
+        Assert.Equal(StrReverse("Hello world"), GridTexts("Translated_Text")(1))
         Assert.False(File.Exists(GetSaveWorkFileFromFile(myDir & "note.txt")))
     End Sub
 
@@ -107,7 +107,7 @@ Public Class MainWindowTests
 
         Dim myResult As String = ReadPart(myDir & "fr_deck.odp", "content.xml")
         Assert.Contains("<text:p>Buenos dias</text:p>", myResult)
-        Assert.Contains("<text:p>" & Reversed("Hello world") & "</text:p>", myResult)
+        Assert.Contains("<text:p>" & StrReverse("Hello world") & "</text:p>", myResult)
     End Sub
 
     <Fact>

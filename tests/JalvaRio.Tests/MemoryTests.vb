@@ -55,7 +55,7 @@ Public Class MemoryTests
 
         Assert.Equal("Good morning", mySegments(1))
         Assert.Equal({1, 1}, mySegmentsLinks(1))
-        Assert.Equal(Reversed("Hello world"), ResultStrings(0))
+        Assert.Equal(StrReverse("Hello world"), ResultStrings(0))
         Assert.Equal("Buenos dias", fString(1))
         Assert.Equal(TM_NOT_FOUND, ToBeTranslatedStrings(1))
         Assert.Null(mySegments(2))

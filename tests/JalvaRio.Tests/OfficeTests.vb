@@ -35,8 +35,8 @@ Public Class OfficeTests
 
         Assert.Equal("OK", GStatus)
         Dim myResult As String = ReadPart(myDir & "es_letter.docx", "word/document.xml")
-        Assert.Contains(Reversed("Hello world"), myResult)
-        Assert.Contains("<w:t>" & Reversed("morning") & "</w:t>", myResult)
+        Assert.Contains(StrReverse("Hello world"), myResult)
+        Assert.Contains("<w:t>" & StrReverse("morning") & "</w:t>", myResult)
     End Sub
 
     <Fact>
@@ -49,9 +49,9 @@ Public Class OfficeTests
 
         Assert.Equal("OK", GStatus)
         Dim myResult As String = ReadPart(myDir & "es_deck.ppt", "ppt/slides/slide1.xml")
-        Assert.Contains("<a:t>" & Reversed("Hello world") & "</a:t>", myResult)
-        Assert.Contains("<a:t>" & Reversed("Good morning") & "</a:t>", myResult)
-        Assert.Contains("<a:t>" & Reversed("Red house") & "</a:t>", myResult)
+        Assert.Contains("<a:t>" & StrReverse("Hello world") & "</a:t>", myResult)
+        Assert.Contains("<a:t>" & StrReverse("Good morning") & "</a:t>", myResult)
+        Assert.Contains("<a:t>" & StrReverse("Red house") & "</a:t>", myResult)
     End Sub
 
     <Fact>
@@ -64,8 +64,8 @@ Public Class OfficeTests
 
         myTranslateFile(myDir & "docs\", True)
 
-        Assert.Contains(Reversed("Hello world"), ReadPart(myDir & "docs/es_letter.docx", "word/document.xml"))
-        Assert.Contains(Reversed("Good morning"), ReadPart(myDir & "docs/es_deck.ppt", "ppt/slides/slide1.xml"))
+        Assert.Contains(StrReverse("Hello world"), ReadPart(myDir & "docs/es_letter.docx", "word/document.xml"))
+        Assert.Contains(StrReverse("Good morning"), ReadPart(myDir & "docs/es_deck.ppt", "ppt/slides/slide1.xml"))
     End Sub
 
 End Class

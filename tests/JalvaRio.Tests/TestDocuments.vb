@@ -66,10 +66,6 @@ Module TestDocuments
         End Using
     End Function
 
-    Public Function Reversed(ByVal text As String) As String
-        Return StrReverse(text)
-    End Function
-
     Public Const ODT_CONTENT As String = "<office:document-content xmlns:office=""urn:oasis:names:tc:opendocument:xmlns:office:1.0"" xmlns:text=""urn:oasis:names:tc:opendocument:xmlns:text:1.0""><office:body><office:text><text:p>Hello world</text:p><text:p>Good morning</text:p></office:text></office:body></office:document-content>"
 
 End Module

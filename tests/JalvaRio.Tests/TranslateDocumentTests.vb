@@ -13,8 +13,8 @@ Public Class TranslateDocumentTests
 
         Assert.Equal("OK", GStatus)
         Dim myLines() As String = File.ReadAllLines(myDir & "es_note.txt")
-        Assert.Contains(Reversed("The house is red."), myLines)
-        Assert.Contains(Reversed("Good morning"), myLines)
+        Assert.Contains(StrReverse("The house is red."), myLines)
+        Assert.Contains(StrReverse("Good morning"), myLines)
     End Sub
 
     <Fact>
@@ -25,7 +25,7 @@ Public Class TranslateDocumentTests
         myTranslateFile(myDir & "data.xml", True)
 
         Dim myResult As String = File.ReadAllText(myDir & "es_data.xml")
-        Assert.Contains("<source>" & Reversed("Hello world") & "</source>", myResult)
+        Assert.Contains("<source>" & StrReverse("Hello world") & "</source>", myResult)
         Assert.Contains("<other>Keep me</other>", myResult)
     End Sub
 
@@ -37,8 +37,8 @@ Public Class TranslateDocumentTests
         myTranslateFile(myDir & "book.xlsx", True)
 
         Dim myResult As String = ReadPart(myDir & "es_book.xlsx", "xl/sharedStrings.xml")
-        Assert.Contains("<t>" & Reversed("Hello world") & "</t>", myResult)
-        Assert.Contains("<t>" & Reversed("Good morning") & "</t>", myResult)
+        Assert.Contains("<t>" & StrReverse("Hello world") & "</t>", myResult)
+        Assert.Contains("<t>" & StrReverse("Good morning") & "</t>", myResult)
         Assert.Equal("<workbook/>", ReadPart(myDir & "es_book.xlsx", "xl/workbook.xml"))
     End Sub
 
@@ -50,8 +50,8 @@ Public Class TranslateDocumentTests
 
         myTranslateFile(myDir & "deck.pptx", True)
 
-        Assert.Contains("<a:t>" & Reversed("Hello world") & "</a:t>", ReadPart(myDir & "es_deck.pptx", "ppt/slides/slide1.xml"))
-        Assert.Contains("<a:t>" & Reversed("Good morning") & "</a:t>", ReadPart(myDir & "es_deck.pptx", "ppt/slides/slide2.xml"))
+        Assert.Contains("<a:t>" & StrReverse("Hello world") & "</a:t>", ReadPart(myDir & "es_deck.pptx", "ppt/slides/slide1.xml"))
+        Assert.Contains("<a:t>" & StrReverse("Good morning") & "</a:t>", ReadPart(myDir & "es_deck.pptx", "ppt/slides/slide2.xml"))
     End Sub
 
     <Fact>
@@ -62,8 +62,8 @@ Public Class TranslateDocumentTests
         myTranslateFile(myDir & "letter.odt", True)
 
         Dim myResult As String = ReadPart(myDir & "es_letter.odt", "content.xml")
-        Assert.Contains("<text:p>" & Reversed("Hello world") & "</text:p>", myResult)
-        Assert.Contains("<text:p>" & Reversed("Good morning") & "</text:p>", myResult)
+        Assert.Contains("<text:p>" & StrReverse("Hello world") & "</text:p>", myResult)
+        Assert.Contains("<text:p>" & StrReverse("Good morning") & "</text:p>", myResult)
     End Sub
 
     <Fact>
@@ -78,8 +78,8 @@ Public Class TranslateDocumentTests
 
         Assert.Equal(2, GDirStatus.Count)
         Assert.Equal(2, GTranslateDirNbOK)
-        Assert.Contains(Reversed("Hello world"), File.ReadAllText(myDir & "docs/es_a.txt"))
-        Assert.Contains(Reversed("Good morning"), ReadPart(myDir & "docs/es_b.odt", "content.xml"))
+        Assert.Contains(StrReverse("Hello world"), File.ReadAllText(myDir & "docs/es_a.txt"))
+        Assert.Contains(StrReverse("Good morning"), ReadPart(myDir & "docs/es_b.odt", "content.xml"))
         Assert.False(File.Exists(myDir & "docs/es_es_old.txt"))
     End Sub
 
