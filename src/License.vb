@@ -6,7 +6,7 @@ Public Class License
         If LibCommon.CheckLicense(LicenceNumber.Text) Then
             Me.Visible = False
             myInitForm.Enabled = True
-        Else
+        ElseIf Not Me.IsDisposed Then   ' disposed: the server refused the number and MyGetKey ended the program
             myInfoMsgBox("Sorry, this License is not Valid" & vbNewLine & "You can get one here: www.license-shop.example")
             Me.Enabled = True
         End If
@@ -33,6 +33,7 @@ Public Class License
     ''' Also the HandleDestroyed handler, so closing this form enters demo mode as Cancel does.
     ''' </summary>
     Private Sub License_HandleDestroyed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
+        If myInitForm.IsDisposed Then Exit Sub   ' the program is ending (Application.Exit)
 
         DEMO_VERSION = 1
         myInitForm.Text = myInitForm.Text & " (DEMO VERSION)"

@@ -31,6 +31,23 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub RefusedLicenceEndsTheProgram()
+        Settings.Translator = 0
+        OpenMainWindow(myDir)
+        myLicense.LicenceNumber.Text = "ABCDE-12345"
+        Dim myError As Exception = Nothing
+        Dim myHandler As New Threading.ThreadExceptionEventHandler(Sub(s, e) myError = e.Exception)
+        AddHandler Application.ThreadException, myHandler
+
+        myLicense.Submit.PerformClick()
+
+        RemoveHandler Application.ThreadException, myHandler
+        Assert.Null(myError)   ' as the program closes, the dialog's demo switch meets no closed window
+        Assert.True(myInitForm.IsDisposed)
+        Assert.False(myLicense.Enabled)   ' no second message, the closed dialog is not enabled again
+    End Sub
+
+    <Fact>
     Public Sub StartTranslatesAndFillsTheGridStatisticsAndLog()
         OpenDemoWindow(myDir)
 
@@ -138,6 +155,18 @@ Public Class MainWindowTests
         Next
 
         Assert.Equal(0, DialogsAnswered)
+    End Sub
+
+    <Fact>
+    Public Sub LockButtonLocksTheDocumentUntilThePickedDate()
+        OpenDemoWindow(myDir)
+        myInitForm.TextBox1.Text = NewNote("Hello world")
+
+        myInitForm.ButtonLockSource.PerformClick()
+
+        Dim myLock As New LockFile(myDir & "note.txt")
+        Assert.True(myLock.IsLocked())
+        Assert.Equal(Date.Today.AddDays(1).ToLongDateString, myLock.LockUntil)
     End Sub
 
     <Fact>
