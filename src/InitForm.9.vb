@@ -225,7 +225,7 @@ Partial Public Class InitForm
             Lockform.ShowDialog()
             If Lockform.DialogResult = System.Windows.Forms.DialogResult.OK Then
                 Try
-                    myLock.LockUntil = Lockform.DateTimePickerLockUntil.Text
+                    myLock.LockUntil = Lockform.DateTimePickerLockUntil.Value.ToLongDateString   ' Mono empties Text once the dialog has closed
                     ' LockSince holds the UTC date as long-date text in the current culture's
                     ' format.
                     myLock.LockSince = Date.UtcNow.ToLongDateString

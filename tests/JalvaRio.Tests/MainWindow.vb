@@ -38,14 +38,18 @@ Module MainWindow
     End Function
 
     ''' <summary>
-    ''' Answers every message box and question shown from now on with the given result.
+    ''' Answers every message box and question shown from now on with the given result, and the
+    ''' lock dialog with OK on tomorrow's date.
     ''' </summary>
     Private Sub AnswerDialogs(ByVal result As DialogResult)
         DialogsAnswered = 0
         myAnswer = New Windows.Forms.Timer With {.Interval = 100}
         AddHandler myAnswer.Tick, Sub()
                                       For Each myForm As Form In Application.OpenForms.Cast(Of Form).ToList
-                                          If myForm.Modal Then
+                                          If TypeOf myForm Is FormLock Then
+                                              CType(myForm, FormLock).DateTimePickerLockUntil.Value = Date.Today.AddDays(1)
+                                              myForm.DialogResult = DialogResult.OK
+                                          ElseIf myForm.Modal Then
                                               myForm.DialogResult = result
                                               DialogsAnswered += 1
                                           End If
