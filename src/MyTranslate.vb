@@ -291,7 +291,7 @@ Module MyTranslate
                     Case XmlNodeType.Comment
                         writer.WriteComment(reader.Value)
                     Case XmlNodeType.XmlDeclaration
-                        writer.WriteNode(reader, True)
+                        writer.WriteProcessingInstruction(reader.Name, reader.Value)
                         writer.WriteWhitespace(" ")
                     Case XmlNodeType.Document
                         writer.WriteNode(reader, True)

@@ -462,6 +462,7 @@ Module PowerPointTranslator
         Dim NumSlides As Integer
 
         Dim Status As String = "OK"
+        Dim NbOK As Integer = GTranslateDirNbOK   ' MyGenericTranslation may count this file too
 
         SEGMENTS_TAGS = "a:p,c:v"
         FRAGMENTS_TAGS = "a:t,c:v"
@@ -662,7 +663,9 @@ OpenError:
 
 FIN:
         oPres = Nothing
+        If Status = "OK" Then Status = GStatus   ' what MyGenericTranslation left
         GStatus = Status
+        GTranslateDirNbOK = NbOK
 
         If Status = "OK" Or Status = "CANCELED" Then GTranslateDirNbOK = GTranslateDirNbOK + 1
 

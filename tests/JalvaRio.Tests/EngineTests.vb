@@ -61,6 +61,10 @@ Public Class EngineTests
         Settings.TranslatorVersion = 0
         TranslateNote(myDir)
         Assert.Equal("KO", GStatus)   ' no key
+        MakePackage(myDir & "deck.pptx", "ppt/slides/slide1.xml", "<p:sld xmlns:p=""p"" xmlns:a=""a""><a:p><a:t>Hello world</a:t></a:p></p:sld>")
+        myTranslateFile(myDir & "deck.pptx", True)
+        Assert.Equal("KO", GStatus)
+        Assert.False(File.Exists(myDir & "es_deck.pptx"))
 
         GGoogleClientKeyId = "my-key"
         GTo = "de"

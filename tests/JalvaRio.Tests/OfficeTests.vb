@@ -64,6 +64,7 @@ Public Class OfficeTests
 
         myTranslateFile(myDir & "docs\", True)
 
+        Assert.Equal(2, GTranslateDirNbOK)   ' each file once
         Assert.Contains(StrReverse("Hello world"), ReadPart(myDir & "docs/es_letter.docx", "word/document.xml"))
         Assert.Contains(StrReverse("Good morning"), ReadPart(myDir & "docs/es_deck.ppt", "ppt/slides/slide1.xml"))
     End Sub

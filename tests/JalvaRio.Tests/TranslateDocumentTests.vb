@@ -30,6 +30,17 @@ Public Class TranslateDocumentTests
     End Sub
 
     <Fact>
+    Public Sub XmlDeclarationFollowedByTheRootKeepsTheRoot()
+        Dim myDir As String = NewWorkDir()
+        File.WriteAllText(myDir & "data.xml", "<?xml version=""1.0"" encoding=""UTF-8""?><doc><source>Hello world</source></doc>")
+
+        myTranslateFile(myDir & "data.xml", True)
+
+        Assert.Equal("OK", GStatus)
+        Assert.Contains("<doc><source>" & StrReverse("Hello world") & "</source></doc>", File.ReadAllText(myDir & "es_data.xml"))
+    End Sub
+
+    <Fact>
     Public Sub ExcelSharedStringsAreTranslated()
         Dim myDir As String = NewWorkDir()
         MakePackage(myDir & "book.xlsx", "xl/sharedStrings.xml", "<sst xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><si><t>Hello world</t></si><si><t>Good morning</t></si></sst>", "xl/workbook.xml", "<workbook/>")
