@@ -419,7 +419,7 @@ Partial Class FormEditSegment
         '
         'FormEditSegment
         '
-        Me.AcceptButton = Me.ButtonEditSegmentCancel
+        Me.AcceptButton = Me.ButtonEditSegmentOk
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White

@@ -37,7 +37,8 @@ Public Class FormEditSegment
     End Sub
 
     Private Sub ButtonEditSegmentChoiceTM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEditSegmentChoiceTM.Click
-        ' Needs a current cell. Column 0 holds the TM target and column 1 holds the TM file path.
+        ' Does nothing without a current cell. Column 0 holds the TM target and column 1 holds the TM file path.
+        If DataGridViewEditSegmentTM.CurrentCell Is Nothing Then Exit Sub
         Dim gRowIndex As Integer = DataGridViewEditSegmentTM.CurrentCell.RowIndex()
         Dim gRow As DataGridViewRow = DataGridViewEditSegmentTM.Rows.Item(gRowIndex)
         TextBoxEditSegmentTarget.Text = gRow.Cells.Item(0).Value
@@ -80,6 +81,7 @@ Public Class FormEditSegment
 
         Dim myFrom, myTo As String
 
+        If DataGridViewEditSegmentTM.CurrentCell Is Nothing Then Exit Sub   ' no TM listed
         Dim gRowIndex As Integer = DataGridViewEditSegmentTM.CurrentCell.RowIndex()
         Dim gRow As DataGridViewRow = DataGridViewEditSegmentTM.Rows.Item(gRowIndex)
 

@@ -184,9 +184,9 @@ myErr:
                 End If
             Next myRowIndex
             For myRowIndex = DataGridView1.Rows.Count - 1 To 0 Step -1
-                If InStr(DataGridView1.Item("Initial_Text", myRowIndex).Value, TextBoxFrom.Text) > 0 And DataGridView1.Rows(myRowIndex).Cells("Translated_Text").Visible = True Then
-                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Initial_Text")
-                    DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Selected = True
+                If InStr(DataGridView1.Item("Translated_Text", myRowIndex).Value, TextBoxFrom.Text) > 0 And DataGridView1.Rows(myRowIndex).Cells("Translated_Text").Visible = True Then
+                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Translated_Text")
+                    DataGridView1.Rows(myRowIndex).Cells("Translated_Text").Selected = True
                     GSearch = myRowIndex
                     Exit Sub
                 End If
@@ -297,10 +297,9 @@ myErr:
         ' Three entries plus a trailing ";" split into 4 parts with UBound 3, and exactly 3
         ' entries are added. Without the trailing ";" the last entry is dropped.
         While i < UBound(mySplitValue)
-            ' Substring(3) removes the first three characters of each entry. An entry shorter than
-            ' three characters would throw.
-            ComboBoxFrom.Items.Add(mySplitValue(i).Substring(3))
-            ComboBoxTo.Items.Add(mySplitValue(i).Substring(3))
+            ' The name follows the "=" of each entry. An entry without "=" would throw.
+            ComboBoxFrom.Items.Add(Split(mySplitValue(i), "=")(1))
+            ComboBoxTo.Items.Add(Split(mySplitValue(i), "=")(1))
             i += 1
         End While
 

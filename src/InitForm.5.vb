@@ -155,8 +155,8 @@ Suite2:
 
         Select Case ComboBoxTranslator.SelectedIndex
             Case 0, 2
-                ' Each entry has the form "code=Name", and Substring(3) assumes the code is
-                ' exactly two letters followed by "=". The list ends with ";", so Split leaves an
+                ' Each entry has the form "code=Name", and the name follows the "=" whatever the
+                ' length of the code. The list ends with ";", so Split leaves an
                 ' empty last element that the "< UBound" loop skips. For example,
                 ' "en=English;fr=French;" gives three elements with UBound 2, so "English" and
                 ' "French" are added.
@@ -166,8 +166,8 @@ Suite2:
         End Select
 
         While iCombo < UBound(list)
-            ComboBoxFrom.Items.Add(list(iCombo).Substring(3))
-            ComboBoxTo.Items.Add(list(iCombo).Substring(3))
+            ComboBoxFrom.Items.Add(Split(list(iCombo), "=")(1))
+            ComboBoxTo.Items.Add(Split(list(iCombo), "=")(1))
             iCombo += 1
         End While
 
@@ -182,8 +182,8 @@ Suite2:
             ' The menu shows the full "code=Name" entry, while the combos below show only the
             ' name.
             LangagesToolStripMenuItem.DropDownItems.Add(list(iCombo))
-            ComboBoxSourceLanguage.Items.Add(list(iCombo).Substring(3))
-            ComboBoxTargetLanguage.Items.Add(list(iCombo).Substring(3))
+            ComboBoxSourceLanguage.Items.Add(Split(list(iCombo), "=")(1))
+            ComboBoxTargetLanguage.Items.Add(Split(list(iCombo), "=")(1))
             iCombo += 1
         End While
     End Sub
@@ -225,6 +225,7 @@ Suite2:
             MyStreamReader = New IO.StreamReader(httpStream, Encoding.UTF8)
 
             xmlString = MyStreamReader.ReadToEnd()
+            HttpResp.Close()
             xmlString = HttpUtility.HtmlDecode(xmlString)
             MyString = ""
             biletters = ""
@@ -277,6 +278,7 @@ Suite2:
                 MSlanguages = MSlanguages & MSlist(i) & "=" & reader.ReadLine() & ";"
                 i += 1
             Loop
+            response2.Close()
             My.Settings.MSlangages = MSlanguages
             My.Settings.Save()
 
@@ -294,8 +296,8 @@ Suite2:
 
 
             While i < UBound(oListLanguages)
-                ComboBoxFrom.Items.Add(oListLanguages(i).Substring(3))
-                ComboBoxTo.Items.Add(oListLanguages(i).Substring(3))
+                ComboBoxFrom.Items.Add(Split(oListLanguages(i), "=")(1))
+                ComboBoxTo.Items.Add(Split(oListLanguages(i), "=")(1))
                 i += 1
             End While
 
@@ -320,9 +322,9 @@ Suite2:
         Dim alist(0 To 2) As String
 
         If Reponse2 = MsgBoxResult.No Then GoTo Suite
-        ' The separator text must hold two parts split by ";". Without a ";", Split returns one
-        ' element and alist(1) throws.
-        alist = Split(MSSeparator.Text, ";")
+        ' The separator text holds two parts split by ";". Without a ";" the second separator is
+        ' empty.
+        alist = Split(MSSeparator.Text & ";", ";")
         My.Settings.MSSeparator = alist(0)
         My.Settings.MSSeparator2 = alist(1)
         My.Settings.MSpacketsize = MSpacketsize.Value
@@ -358,8 +360,8 @@ Suite2:
         End Select
 
         While i < UBound(ListLanguages)
-            ComboBoxFrom.Items.Add(ListLanguages(i).Substring(3))
-            ComboBoxTo.Items.Add(ListLanguages(i).Substring(3))
+            ComboBoxFrom.Items.Add(Split(ListLanguages(i), "=")(1))
+            ComboBoxTo.Items.Add(Split(ListLanguages(i), "=")(1))
 
             i += 1
         End While
@@ -515,6 +517,7 @@ Suite:
             Dim xmlString As String
 
             xmlString = MyStreamReader.ReadToEnd()
+            HttpResp.Close()
             xmlString = HttpUtility.HtmlDecode(xmlString)
             buffer = ""
             biletters = ""
@@ -555,8 +558,8 @@ Suite:
             End Select
 
             While i < UBound(oListLanguages)
-                ComboBoxFrom.Items.Add(oListLanguages(i).Substring(3))
-                ComboBoxTo.Items.Add(oListLanguages(i).Substring(3))
+                ComboBoxFrom.Items.Add(Split(oListLanguages(i), "=")(1))
+                ComboBoxTo.Items.Add(Split(oListLanguages(i), "=")(1))
                 i += 1
             End While
 

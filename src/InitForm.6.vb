@@ -186,9 +186,8 @@ Partial Public Class InitForm
                 docdest.Save(TMmgtFile)
             Catch ex As Exception
                 myBugMsgBox("Save TM description error" & vbCrLf & vbCrLf & ex.Message)
+                quiet = True   ' no completion box after the error box
             Finally
-                ' Finally also runs after a failed save, so with quiet False the completion box
-                ' follows the error box.
                 If quiet = False Then
                     myInfoMsgBox("Save TM description completed")
                 End If
@@ -369,6 +368,7 @@ Partial Public Class InitForm
         ' improvement file as its single active entry. The names follow "<from>_to_<to>_TMmgt.xml"
         ' and "<from>_to_<to>_JalvaRioImprove.xml".
         If FileExists(TMmgtImproveFile) = False Then
+            DataGridViewTM.Rows.Clear()   ' the grid may hold another pair's memories
             ImprovementFile = GImprovementDir _
                 & GetBiletterFromLanguage(Me.ComboBoxFrom.Text) _
                 & "_to_" _

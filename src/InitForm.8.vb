@@ -69,6 +69,7 @@ Partial Public Class InitForm
                             Next
                             listlang(i) = vbNullString
                         Catch ex As Exception
+                            listlang(0) = vbNullString   ' not the previous pair's TMs
                         Finally
                         End Try
                         isImprovedb = False

@@ -97,10 +97,9 @@ Partial Public Class InitForm
             ModuleDOS.WasPriorityLayout = True
         End If
 
-        ' Red marks that a save-work file exists. It is set before the save returns, so it stays
-        ' red even when the save fails.
-        ButtonResumeWork.ForeColor = Color.Red
+        ' Red marks that a save-work file exists, so it is set once the save has succeeded.
         If MyTranslate.SaveImprovementWork(GetSaveWorkFileFromFile(TextBox1.Text)) Then
+            ButtonResumeWork.ForeColor = Color.Red
             Call myInfoMsgBox("Save Work Completed.")
         End If
 
@@ -170,7 +169,7 @@ Partial Public Class InitForm
         If FileExists(GetLocalFileFromFile(TextBox1.Text)) Then
             If MsgBox("Confirm Reset Local TM", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
             Kill(GetLocalFileFromFile(TextBox1.Text))
-            ButtonResumeWork.ForeColor = Color.Black
+            ButtonResumeWork.ForeColor = If(FileExists(GetSaveWorkFileFromFile(TextBox1.Text)), Color.Red, Color.Black)
             myInfoMsgBox("Reset Local TM Completed.")
         End If
 
@@ -193,14 +192,11 @@ Partial Public Class InitForm
                         Exit Sub
                     Else
                         myLock.UnLock()
+                        ButtonLockSource.BackgroundImage = My.Resources.Unlock
                     End If
                 Catch ex As Exception
                     myBugMsgBox("Unlock File Error : " & vbCrLf & vbCrLf & ex.Message)
                 End Try
-
-                ' The icon switches to Unlock even when UnLock threw, since the Catch only reports
-                ' the error.
-                ButtonLockSource.BackgroundImage = My.Resources.Unlock
 
             Else 'Reset
                 If MsgBox(myLock.LockMsgLock & vbCrLf & vbCrLf & "Unlock anyway ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
@@ -208,11 +204,10 @@ Partial Public Class InitForm
                 Else
                     Try
                         myLock.UnLock()
+                        ButtonLockSource.BackgroundImage = My.Resources.Unlock
                     Catch ex As Exception
                         myBugMsgBox("Unlock File Error : " & vbCrLf & vbCrLf & ex.Message)
                     End Try
-
-                    ButtonLockSource.BackgroundImage = My.Resources.Unlock
 
                 End If
             End If
@@ -233,11 +228,10 @@ Partial Public Class InitForm
                     myLock.UserName = GetUserName()
 
                     myLock.Lock()
+                    ButtonLockSource.BackgroundImage = My.Resources.Lock
                 Catch ex As Exception
                     myBugMsgBox("Lock File Error : " & vbCrLf & vbCrLf & ex.Message)
                 End Try
-
-                ButtonLockSource.BackgroundImage = My.Resources.Lock
             End If
         End If
 

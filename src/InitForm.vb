@@ -197,7 +197,7 @@ Partial Public Class InitForm
     ''' characters outside the system code page therefore does not reach the shell unchanged. A
     ''' Declare inside a class is always Shared, so it can be called without a form instance.
     ''' </summary>
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Long, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) As Long
+    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As IntPtr
     ''' <summary>
     ''' The open dialog's filter (1-based) that holds the file in TextBox1, else the last one, "All Files".
     ''' </summary>

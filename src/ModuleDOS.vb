@@ -49,6 +49,7 @@ Module ModuleDOS
 
     Public GPersistantindexTM(SIZE_TM_MAX) As Integer      ' for dynamic tooltip bubble acces from translation (index! in TM)
     Public GPersistantmodifyedTM(SIZE_TM_MAX) As Boolean   ' for Cache solving modification (Google, Bing...)
+    Public GUnreadTMs As New List(Of String)                 ' TM files that exist but could not be read: not rewritten
 
     Public GPersistantCacheiString(SIZE_TM_MAX) As String   ' i lang
     Public GPersistantCacherString(SIZE_TM_MAX) As String   ' r lang
@@ -266,9 +267,9 @@ Module ModuleDOS
         Dim myCommand As String() = System.Environment.GetCommandLineArgs()
         If UBound(myCommand) >= 1 Then   ' exe=#0
             ' Arguments after the exe name come as option/value pairs, so an odd count is
-            ' rejected. A single argument is let through so that "-help" alone reaches the loop.
+            ' rejected. "-help" alone is let through so that it reaches the loop.
             ' Example: "-from en -to fr" gives UBound = 4 and is accepted.
-            If (UBound(myCommand) Mod 2 <> 0) And UBound(myCommand) <> 1 Then
+            If (UBound(myCommand) Mod 2 <> 0) And (UBound(myCommand) <> 1 Or myCommand(1).ToLower <> "-help") Then
                 Usage()
             Else
                 ' go for command line operations

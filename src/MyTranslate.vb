@@ -923,6 +923,7 @@ Module MyTranslate
                         Dim serializer As DataContractJsonSerializer = New DataContractJsonSerializer(token.[GetType]())
                         ' Get deserialized object from JSON stream
                         token = TryCast(serializer.ReadObject(tokenResponse.GetResponseStream()), AdmAccessToken)
+                        tokenResponse.Close()
 
                         'save refresh_token
                         My.Settings.RefreshToken = token.refresh_token
@@ -961,6 +962,7 @@ Module MyTranslate
                         Dim serializer As DataContractJsonSerializer = New DataContractJsonSerializer(tokenwo.[GetType]())
                         ' Get deserialized object from JSON stream
                         tokenwo = TryCast(serializer.ReadObject(tokenResponse.GetResponseStream()), AdmAccessTokenWoRefreshToken)
+                        tokenResponse.Close()
                         If IsNothing(token) Then
                             token = New AdmAccessToken()
                         End If
@@ -995,6 +997,9 @@ Module MyTranslate
                 Dim responseStream As Stream = response.GetResponseStream()
                 Dim translatedStream As New StreamReader(responseStream, System.Text.Encoding.UTF8)
                 Dim translationnext As String = translatedStream.ReadToEnd()
+                translatedStream.Close()
+                responseStream.Close()
+                response.Close()
                 myResultString = HttpUtility.HtmlDecode(translationnext)
                 ' Entities are decoded first, and the bare ampersands this leaves are then
                 ' re-escaped so LoadXml accepts the text.
@@ -1025,10 +1030,6 @@ Module MyTranslate
                         End If
                     End If
                 End While
-
-                translatedStream.Close()
-                responseStream.Close()
-                response.Close()
 
             Catch ex As Exception
                 ' The first failure clears the cached token and loops back, which requests a new
@@ -1100,11 +1101,12 @@ Module MyTranslate
             ' entry resolves to that earlier entry.
             ifind = InStr(datafromlanguage, language)
             If ifind > 0 Then
-                ' The code is read from the two characters that start three places before the
-                ' match, so each entry must be the code, one separator character, then the name.
-                ' For example, in "en=English" InStr returns 4 and Substring(0, 2) gives "en". A
-                ' match in the first three characters makes Substring throw.
-                reply = datafromlanguage.Substring(ifind - 4, 2)
+                ' The code is what stands between the entry's start (after the previous ";") and
+                ' the "=" just before the match. For example, in "en=English" InStr returns 4 and
+                ' the code is "en"; "zh-CHS=Chinese" gives "zh-CHS". A match in the first
+                ' character makes Substring throw.
+                reply = datafromlanguage.Substring(0, ifind - 2)
+                reply = reply.Substring(reply.LastIndexOf(";") + 1)
             End If
         End If
         Return reply
@@ -1449,6 +1451,7 @@ Module MyTranslate
         sFrom = GetBiletterLanguage("from")
         sTo = GetBiletterLanguage("to")
         sLastCouple = sFrom & "_to_" & sTo
+        GUnreadTMs.Clear()
 
         'Initialize all string current table
         'MyInit releated
@@ -1484,7 +1487,8 @@ Module MyTranslate
                         Dim _myTM As String = Trim(xn.InnerText)
                         ' Only TM nodes with at least one attribute and an existing file are
                         ' loaded. An error inside one TM file keeps the entries read so far, drops
-                        ' the rest of that file, and moves on to the next.
+                        ' the rest of that file, marks it unread so that no save rewrites it, and
+                        ' moves on to the next.
                         If FileExists(_myTM) And xn.Attributes.Count > 0 Then
                             Try
                                 Dim myxmlDoc As XmlDocument = New XmlDocument()
@@ -1513,6 +1517,7 @@ Module MyTranslate
                                     i = i + 1
                                 Next
                             Catch ex As Exception
+                                GUnreadTMs.Add(_myTM)
                             End Try
                         End If
                         indexTm = indexTm + 1
@@ -1550,6 +1555,7 @@ Module MyTranslate
                     Next
 
                 Catch ex As Exception
+                    If FileExists(GImprovementFile) Then GUnreadTMs.Add(GImprovementFile)
                 End Try
             End If
         End If
@@ -1582,6 +1588,7 @@ Module MyTranslate
             Next
 
         Catch ex As Exception
+            If FileExists(GetLocalFileFromFile(FileToTranslate)) Then GUnreadTMs.Add(GetLocalFileFromFile(FileToTranslate))
         End Try
 
     End Sub
@@ -1593,8 +1600,8 @@ Module MyTranslate
 
         ' Rebuilds File entirely from the in-memory table. It keeps entries whose index is indexTM
         ' or indexTMnew, and, when myAs is set, every modified entry. Entries not in memory are
-        ' dropped, so the table must be loaded first. Callers pass -2 as an index they do not want
-        ' matched.
+        ' dropped, so the table must be loaded first; a TM that could not be read then is left
+        ' untouched. Callers pass -2 as an index they do not want matched.
         Dim xmlDoc As New XmlDocument()
         Dim node As XmlNode
         Dim el As XmlElement
@@ -1608,6 +1615,8 @@ Module MyTranslate
         ' If the file is locked, it is left untouched and a message is shown.
         If mylockfile.IsLocked Then
             myBugMsgBox(mylockfile.LockMsgLock())
+        ElseIf myAs = "" And GUnreadTMs.Contains(File) Then
+            myBugMsgBox("TM '" & File & "' could not be read: it is left unchanged")
         Else
             Try
                 mylockfile.Lock()
@@ -1645,13 +1654,11 @@ Module MyTranslate
 
                 xmlDoc.Save(File)
 
-                'Unlock file
-                mylockfile.UnLock()
-
             Catch ex As Exception
                 myBugMsgBox("Save Improvement database error" & ControlChars.CrLf & ControlChars.CrLf & ex.Message)
             Finally
-
+                'Unlock file
+                mylockfile.UnLock()
             End Try
         End If
 

@@ -29,8 +29,8 @@ Module TranslateDir
                 wTypeFileToTest = Split("*.od*;*.txt;*.xml", ";")
         End Select
 
-        ' Names whose first three characters equal this code plus "_" are skipped in both passes.
-        ' This only matches a two-character code, so "fr" skips "fr_report.doc".
+        ' Names that start with this code plus "_" are skipped in both passes, so "fr" skips
+        ' "fr_report.doc" and "zh-CHS" skips "zh-CHS_report.doc".
         wOldTypeTranslationLang = GetBiletterLanguage("to")
         wOldTypeTranslationLang = wOldTypeTranslationLang & "_"
 
@@ -41,7 +41,7 @@ Module TranslateDir
                 myFiles = myDirectory.GetFiles(myMask)
                 If myFiles IsNot Nothing Then
                     For Each myFile In myFiles
-                        If wOldTypeTranslationLang <> Mid(myFile.Name, 1, 3) Then
+                        If wOldTypeTranslationLang <> Mid(myFile.Name, 1, Len(wOldTypeTranslationLang)) Then
                             GNbFileToTranslate = GNbFileToTranslate + 1
                         End If
                     Next
@@ -64,7 +64,7 @@ Module TranslateDir
                 myFiles = myDirectory.GetFiles(myMask)
                 If myFiles IsNot Nothing Then
                     For Each myFile In myFiles
-                        If wOldTypeTranslationLang <> Mid(myFile.Name, 1, 3) Then
+                        If wOldTypeTranslationLang <> Mid(myFile.Name, 1, Len(wOldTypeTranslationLang)) Then
                             ' FromInteractive is False, so an unhandled extension does nothing
                             ' here unless console mode is on.
                             myTranslateFile(myFile.FullName, False)
@@ -201,6 +201,7 @@ Module TranslateDir
                     OdfTranslation.MyOdfTranslation(FileToTranslate, False)
                     SetCacheFileImprovements(FileToTranslate)
                 Case Else
+                    GStatus = "KO"   ' nothing translated here, whatever an earlier file left
 
                     ' Anything unmatched is treated as a directory, but only from interactive or
                     ' console calls. Batch calls from myTranslateDir fall through silently.

@@ -46,6 +46,8 @@ Opening:
 
             Catch ex As Exception
 
+                myBugMsgBox(ex.Message)
+
                 GoTo fin_err
 
             End Try
@@ -79,6 +81,14 @@ Opening:
             End If
 
             OpenCount = OpenCount + 1
+
+            Try
+
+                pptxmlApp.Quit()
+
+            Catch
+
+            End Try
 
             pptxmlApp = Nothing
 
@@ -225,6 +235,14 @@ fin_close:
         sourceDoc = Nothing
 
 fin:
+
+        Try
+
+            Kill(wMyXmlFile)
+
+        Catch
+
+        End Try
 
         MyEndTranslation(FileToTranslate, UStatus)
 
@@ -392,6 +410,8 @@ fin:
                         End If
 
                     Catch ex As Exception
+
+                        myBugMsgBox(ex.Message)
 
                         GoTo fin_err
 

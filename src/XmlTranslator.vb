@@ -61,6 +61,7 @@ Module XmlTranslator
                 z.ExtractAll(GetPathFromPath(ZipToFile), Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
                 z.Dispose()
             Catch ex As Exception
+                z.Dispose()
                 myBugMsgBox("Extract Zip data Error: " & FileToTranslate & ControlChars.NewLine & ControlChars.NewLine & ex.Message)
                 GStatus = "KO"
                 Exit Sub

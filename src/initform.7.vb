@@ -23,10 +23,11 @@ Partial Public Class InitForm
             Dim ROW_Count As DataGridViewRow
             row = DataGridView1.Rows.Count
             ' Grid row i must correspond to editString(i). Only segment rows are collected; string
-            ' rows are dropped here and regenerated from mySegmentsLinks afterwards.
+            ' rows are dropped here and regenerated from mySegmentsLinks afterwards. When segment
+            ' rows are hidden (FragmentOnly and WasPriorityLayout), the string rows are sorted.
             For i = 0 To (row - 1)
                 ROW_Count = DataGridView1.Rows.Item(i)
-                If editIsSegment(i) Then
+                If editIsSegment(i) Or (My.Settings.FragmentOnly And WasPriorityLayout) Then
                     tempArrayEditstring(ii) = ROW_Count.Cells(column).Value
                     tempArrayEditIsSegment(ii) = editString(i)
                     ii = ii + 1
@@ -82,8 +83,13 @@ Partial Public Class InitForm
             ii = 0
             Dim jjj As Integer
             For i = 0 To (ArrayCount - 1)
-                ' When FragmentOnly and WasPriorityLayout are both set, the segment row itself is
-                ' left out and only its strings are listed.
+                If My.Settings.FragmentOnly And WasPriorityLayout Then
+                    ' Segment rows are hidden: the sorted entries are the strings themselves.
+                    editString(ii) = tempArrayEditIsSegment(i)
+                    editIsSegment(ii) = False
+                    ii = ii + 1
+                    Continue For
+                End If
                 If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
                     editString(ii) = tempArrayEditIsSegment(i)
                     editIsSegment(ii) = True
@@ -134,7 +140,7 @@ Partial Public Class InitForm
             row = DataGridView1.Rows.Count
             For i = 0 To (row - 1)
                 ROW_Count = DataGridView1.Rows.Item(i)
-                If editIsSegment(i) = True Then
+                If editIsSegment(i) = True Or (My.Settings.FragmentOnly And WasPriorityLayout) Then
                     ' Len of an empty cell (Nothing) is 0, so empty cells sort as shortest.
                     tempArray(ii) = Len(ROW_Count.Cells(column).Value) 'Length
                     tempArrayEditIsSegment(ii) = editString(i)
@@ -186,6 +192,13 @@ Partial Public Class InitForm
             ii = 0
             Dim j, y As Integer
             For i = 0 To (ArrayCount - 1)
+                If My.Settings.FragmentOnly And WasPriorityLayout Then
+                    ' Segment rows are hidden: the sorted entries are the strings themselves.
+                    editString(ii) = tempArrayEditIsSegment(i)
+                    editIsSegment(ii) = False
+                    ii = ii + 1
+                    Continue For
+                End If
                 If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
                     editString(ii) = tempArrayEditIsSegment(i)
                     editIsSegment(ii) = True

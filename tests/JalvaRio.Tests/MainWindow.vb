@@ -87,6 +87,13 @@ Module MainWindow
         WaitForWorker()
     End Sub
 
+    ''' <summary>
+    ''' Raises a control's event as Windows Forms does, through its protected method (OnCellDoubleClick, ProcessDialogKey).
+    ''' </summary>
+    Public Function Raise(ByVal myControl As Control, ByVal method As String, ByVal args As Object) As Object
+        Return myControl.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(myControl, {args})
+    End Function
+
     Public Function GridTexts(ByVal column As String) As List(Of String)
         Return myInitForm.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells(column).Value)).ToList
     End Function

@@ -87,6 +87,35 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub SortOrdersTheFragmentsShownAlone()
+        Settings.FragmentOnly = True
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world", "Good morning"))
+        Assert.Equal({"Hello world", "Good morning"}, GridTexts("Initial_Text"))
+
+        myInitForm.ComboBoxSortType.SelectedItem = "Alphabetic"
+        myInitForm.InitialSizeUp.PerformClick()
+
+        Assert.Equal({"Good morning", "Hello world"}, GridTexts("Initial_Text"))
+    End Sub
+
+    <Fact>
+    Public Sub EditDialogEnterWritesTheTargetToTheGrid()
+        OpenDemoWindow(myDir)
+        StartTranslation(NewNote("Hello world"))
+        myInitForm.DataGridView1.CurrentCell = myInitForm.DataGridView1.Item("Initial_Text", 1)
+        Raise(myInitForm.DataGridView1, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 1))
+        Dim myEdit As FormEditSegment = Application.OpenForms.OfType(Of FormEditSegment).Single
+
+        myEdit.ButtonEditSegmentSaveTargetInTM.PerformClick()   ' no TM listed
+        myEdit.TextBoxEditSegmentTarget.Text = "Hola mundo"
+        Raise(myEdit, "ProcessDialogKey", Keys.Enter)
+
+        Assert.Equal("Hola mundo", myInitForm.DataGridView1.Item("Translated_Text", 1).Value)
+        Assert.True(myInitForm.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub SaveToTmWritesTheEditedTranslation()
         OpenDemoWindow(myDir)
         StartTranslation(NewNote("Hello world"))
@@ -132,6 +161,14 @@ Public Class MainWindowTests
         OpenDemoWindow(myDir)
         myInitForm.TabControl1.SelectTab("TM")
         myInitForm.ComboBoxSourceLanguage.SelectedItem = "English"
+        myInitForm.ComboBoxTargetLanguage.SelectedItem = "Spanish"
+        myInitForm.DataGridViewTM.Rows.Add(True, myDir & "es.xml", "0", "0")
+        ' The memory button of the document's pair (English to French), with no list yet, starts
+        ' that list with its own TM alone
+        myInitForm.TabControl1.SelectTab("Translation")
+        myInitForm.ButtonEditMemory.PerformClick()
+        Assert.DoesNotContain("es.xml", File.ReadAllText(myDir & "TM/en_to_fr_TMmgt.xml"))
+
         myInitForm.ComboBoxTargetLanguage.SelectedItem = "French"
         myInitForm.DataGridViewTM.Rows.Add(True, myDir & "one.xml", "0", "0")
         myInitForm.DataGridViewTM.Rows.Add(False, myDir & "two.xml", "0", "0")
@@ -175,6 +212,7 @@ Public Class MainWindowTests
         Dim myBiletters As String = Settings.biletters
         Dim myMSLanguages As String = Settings.MSlangages
         Dim myMSBiletters As String = Settings.MSbiletters
+        Dim mySaved() As Object = {Settings.MSSeparator, Settings.MSSeparator2, Settings.MicrosoftClientAppId, Settings.languagefrom, Settings.languageto, Settings.MSlanguagefrom, Settings.MSlanguageto}
         Try
             OpenDemoWindow(myDir)
             myInitForm.TabControl1.SelectTab("Advanced")
@@ -188,7 +226,24 @@ Public Class MainWindowTests
             GMicrosoftClientAppId = "my-consent-code"
             myInitForm.ButtonMicrosoftCheckLanguages.PerformClick()
             Assert.Equal("en=English;es=Spanish;", Settings.MSlangages)
+
+            myInitForm.MSSeparator.Text = "<br>"   ' one separator, no ";"
+            myInitForm.ButtonMSSave.PerformClick()
+            Assert.Equal({"<br>", ""}, {Settings.MSSeparator, Settings.MSSeparator2})
+
+            ' Codes longer than two letters
+            Settings.MSlangages = "en=English;zh-CHS=Chinese Simplified;"
+            myInitForm.ComboBoxTranslator.SelectedIndex = 1
+            Assert.Equal({"English", "Chinese Simplified"}, myInitForm.ComboBoxFrom.Items.Cast(Of String))
+            Assert.Equal("zh-CHS", GetBiletterFromLanguage("Chinese Simplified"))
         Finally
+            Settings.MSSeparator = mySaved(0)
+            Settings.MSSeparator2 = mySaved(1)
+            Settings.MicrosoftClientAppId = mySaved(2)
+            Settings.languagefrom = mySaved(3)
+            Settings.languageto = mySaved(4)
+            Settings.MSlanguagefrom = mySaved(5)
+            Settings.MSlanguageto = mySaved(6)
             Settings.langages = myLanguages
             Settings.biletters = myBiletters
             Settings.MSlangages = myMSLanguages

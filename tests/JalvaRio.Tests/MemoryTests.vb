@@ -27,11 +27,16 @@ Public Class MemoryTests
     Public Sub SaveImprovementsWritesTheCorrectionToTheLocalTm()
         Dim myDir As String = NewWorkDir()
         File.WriteAllText(myDir & "note.txt", "Hello world")
+        Const TEAM As String = "<improvements><c><i>Hello</i><r>Hola</r></c><c><i>Wor"   ' partly written
+        File.WriteAllText(myDir & "TM/team.xml", TEAM)
+        File.WriteAllText(myDir & "TM/en_to_es_TMmgt.xml", "<TMmgt><TM active=""YES"">" & myDir & "TM/team.xml</TM></TMmgt>")
         myTranslateFile(myDir & "note.txt", True)
         GLastCouple = "en_to_es"
         fString(0) = "Hola mundo"
 
         SaveImprovements(myDir & "note.txt", "")
+
+        Assert.Equal(TEAM, File.ReadAllText(myDir & "TM/team.xml"))   ' unread, so not rewritten
 
         Dim myTM As String = Text.RegularExpressions.Regex.Replace(File.ReadAllText(myDir & "TM/LocalTMs/en_to_es_LocalTM_note.txt.xml"), ">\s+<", "><")
         Assert.Contains("<i>Hello world</i><r>Hola mundo</r><rold>(new)</rold>", myTM)

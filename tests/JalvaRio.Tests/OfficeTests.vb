@@ -61,10 +61,12 @@ Public Class OfficeTests
         Directory.CreateDirectory(myDir & "docs")
         MakeDocx(myDir & "docs/letter.docx")
         MakePresentation(myDir & "docs/deck.ppt")
+        MakePackage(myDir & "docs/drawing.odg", "content.xml", ODT_CONTENT)   ' no translator for it
 
         myTranslateFile(myDir & "docs\", True)
 
         Assert.Equal(2, GTranslateDirNbOK)   ' each file once
+        Assert.Equal("KO", GDirStatus.Cast(Of String()).Single(Function(s) s(0).EndsWith("drawing.odg"))(1))
         Assert.Contains(StrReverse("Hello world"), ReadPart(myDir & "docs/es_letter.docx", "word/document.xml"))
         Assert.Contains(StrReverse("Good morning"), ReadPart(myDir & "docs/es_deck.ppt", "ppt/slides/slide1.xml"))
     End Sub

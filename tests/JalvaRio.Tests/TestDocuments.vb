@@ -30,6 +30,7 @@ Module TestDocuments
         Settings.Translator = 2
         Settings.TranslatorVersion = 1
         Settings.PriorityLayout = True
+        Settings.FragmentOnly = False
         Settings.CheckMemory = True
         Settings.DocMemoryCache = False
         Settings.TranslateNumbers = False
