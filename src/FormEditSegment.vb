@@ -37,7 +37,8 @@ Public Class FormEditSegment
     End Sub
 
     Private Sub ButtonEditSegmentChoiceTM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEditSegmentChoiceTM.Click
-        ' Does nothing without a current cell. Column 0 holds the TM target and column 1 holds the TM file path.
+        ' Does nothing without a current cell. Column 0 holds the TM target and column 1 holds the
+        ' TM file path.
         If DataGridViewEditSegmentTM.CurrentCell Is Nothing Then Exit Sub
         Dim gRowIndex As Integer = DataGridViewEditSegmentTM.CurrentCell.RowIndex()
         Dim gRow As DataGridViewRow = DataGridViewEditSegmentTM.Rows.Item(gRowIndex)
