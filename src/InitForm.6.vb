@@ -312,8 +312,8 @@ Partial Public Class InitForm
 
                 For Each elem As XmlNode In elemList
 
-                    ' stringName is not reset here, so an entry without a "name" child shows the
-                    ' name of the previous entry.
+                    ' An entry without a "name" child shows an empty name.
+                    stringName = ""
                     stringROLD = ""
                     stringZero = ""
                     stringR = ""
