@@ -83,17 +83,16 @@ Partial Public Class InitForm
             ii = 0
             Dim jjj As Integer
             For i = 0 To (ArrayCount - 1)
-                If My.Settings.FragmentOnly And WasPriorityLayout Then
+                If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
+                    editString(ii) = tempArrayEditIsSegment(i)
+                    editIsSegment(ii) = True
+                    ii = ii + 1
+                Else
                     ' Segment rows are hidden: the sorted entries are the strings themselves.
                     editString(ii) = tempArrayEditIsSegment(i)
                     editIsSegment(ii) = False
                     ii = ii + 1
                     Continue For
-                End If
-                If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
-                    editString(ii) = tempArrayEditIsSegment(i)
-                    editIsSegment(ii) = True
-                    ii = ii + 1
                 End If
 
                 'Now we add the strings from this segment.
@@ -192,17 +191,16 @@ Partial Public Class InitForm
             ii = 0
             Dim j, y As Integer
             For i = 0 To (ArrayCount - 1)
-                If My.Settings.FragmentOnly And WasPriorityLayout Then
+                If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
+                    editString(ii) = tempArrayEditIsSegment(i)
+                    editIsSegment(ii) = True
+                    ii = ii + 1
+                Else
                     ' Segment rows are hidden: the sorted entries are the strings themselves.
                     editString(ii) = tempArrayEditIsSegment(i)
                     editIsSegment(ii) = False
                     ii = ii + 1
                     Continue For
-                End If
-                If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
-                    editString(ii) = tempArrayEditIsSegment(i)
-                    editIsSegment(ii) = True
-                    ii = ii + 1
                 End If
 
                 'Now we add the strings from this segment.
