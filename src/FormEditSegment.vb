@@ -212,7 +212,7 @@ Public Class FormEditSegment
         to_Lang = GetBiletterLanguage("to")
 
         'translate using google
-        If My.Settings.TranslatorVersion > 0 Then
+        If My.Settings.TranslatorVersion > GoogleTranslatorVersion.MultipleTranslation Then
             googletransString = GoogleTranslation(TextBoxEditSegmentSource.Text, from_Lang, to_Lang)
         Else
             ' When TranslatorVersion is 0 or below, the text is passed as a URL-encoded "q="

@@ -17,7 +17,7 @@ Partial Public Class InitForm
     Private Sub InitialTextFrom_Click(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles InitialTextFrom.KeyDown
         ' find the text in datagrid
         ' not visible rows are not searched
-        If e.KeyValue = 13 And e.Modifiers = Keys.None Then
+        If e.KeyValue = Keys.Enter And e.Modifiers = Keys.None Then
             ' Enter alone searches forward from the row after the last match. InStr with
             ' CompareMethod.Binary is case-sensitive, and rows whose cell is not visible are
             ' skipped.
@@ -43,7 +43,7 @@ Partial Public Class InitForm
 
         End If
 
-        If e.KeyValue = 13 And e.Modifiers = Keys.Shift Then
+        If e.KeyValue = Keys.Enter And e.Modifiers = Keys.Shift Then
             ' Shift+Enter searches backward from the row before the last match, then wraps from
             ' the last row.
             For GLigne2 As Integer = GInitialSearch - 1 To 0 Step -1
@@ -154,14 +154,14 @@ Suite2:
         ComboBoxTo.Items.Clear()
 
         Select Case ComboBoxTranslator.SelectedIndex
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 ' Each entry has the form "code=Name", and the name follows the "=" whatever the
                 ' length of the code. The list ends with ";", so Split leaves an
                 ' empty last element that the "< UBound" loop skips. For example,
                 ' "en=English;fr=French;" gives three elements with UBound 2, so "English" and
                 ' "French" are added.
                 list = Split(My.Settings.langages, ";")
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 list = Split(My.Settings.MSlangages, ";")
         End Select
 
@@ -288,9 +288,9 @@ Suite2:
             ComboBoxTo.Items.Clear()
 
             Select Case ComboBoxTranslator.SelectedIndex
-                Case 0, 2
+                Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                     oListLanguages = Split(My.Settings.langages, ";")
-                Case 1
+                Case TranslatorChoice.MicrosoftTranslator
                     oListLanguages = Split(My.Settings.MSlangages, ";")
             End Select
 
@@ -353,9 +353,9 @@ Suite2:
         ComboBoxTo.Items.Clear()
 
         Select Case ComboBoxTranslator.SelectedIndex
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 ListLanguages = Split(My.Settings.langages, ";")
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 ListLanguages = Split(My.Settings.MSlangages, ";")
         End Select
 
@@ -485,10 +485,10 @@ Suite:
         ' Version 0 shows the API V2 group and version 1 the web group. Any other value leaves
         ' both groups as they were.
         Select Case My.Settings.TranslatorVersion
-            Case 0
+            Case GoogleTranslatorVersion.MultipleTranslation
                 GroupBoxGoogleAPIV2.Visible = True
                 GroupBoxGoogleAPIWEB.Visible = False
-            Case 1
+            Case GoogleTranslatorVersion.OneTranslation
                 GroupBoxGoogleAPIWEB.Visible = True
                 GroupBoxGoogleAPIV2.Visible = False
         End Select
@@ -551,9 +551,9 @@ Suite:
             ComboBoxTo.Items.Clear()
 
             Select Case ComboBoxTranslator.SelectedIndex
-                Case 0, 2
+                Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                     oListLanguages = Split(My.Settings.langages, ";")
-                Case 1
+                Case TranslatorChoice.MicrosoftTranslator
                     oListLanguages = Split(My.Settings.MSlangages, ";")
             End Select
 

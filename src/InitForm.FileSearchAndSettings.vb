@@ -287,9 +287,9 @@ myErr:
 
         ' Set States in Combobox
         Select Case ComboBoxTranslator.SelectedIndex
-            Case 0, 2 'google, deepL
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 mySplitValue = Split(My.Settings.langages, ";")
-            Case 1 'Microsoft
+            Case TranslatorChoice.MicrosoftTranslator
                 mySplitValue = Split(My.Settings.MSlangages, ";")
         End Select
 

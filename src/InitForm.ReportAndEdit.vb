@@ -16,9 +16,9 @@ Partial Public Class InitForm
         ListOfLanguages = Nothing
         ' Translator 0 and 2 share the same language list, and 1 uses the Microsoft list.
         Select Case My.Settings.Translator
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 ListOfLanguages = Split(My.Settings.biletters, ";")
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 ListOfLanguages = Split(My.Settings.MSbiletters, ";")
         End Select
 
@@ -362,11 +362,11 @@ Partial Public Class InitForm
                 ' 2 fills neither box.
                 If curRow.Cells("From").Value = "ENGINE" Then
                     Select Case My.Settings.Translator
-                        Case 0
+                        Case TranslatorChoice.GoogleTranslate
                             f.TextBoxEditSegmentGoogle.Text = curRow.Cells("Translated_Text").Value
-                        Case 1
+                        Case TranslatorChoice.MicrosoftTranslator
                             f.TextBoxEditSegmentMicrosoft.Text = curRow.Cells("Translated_Text").Value
-                        Case 2
+                        Case TranslatorChoice.LecTranslator
                     End Select
                 End If
                 If GMicrosoftClientAppId = "" Then
@@ -375,7 +375,7 @@ Partial Public Class InitForm
                 End If
                 ' The Google buttons are disabled only when the key is empty and TranslatorVersion
                 ' is 0.
-                If GGoogleClientKeyId = "" And My.Settings.TranslatorVersion = 0 Then
+                If GGoogleClientKeyId = "" And My.Settings.TranslatorVersion = GoogleTranslatorVersion.MultipleTranslation Then
                     f.ButtonEditSegmentChoiceGoogle.Enabled = False
                     f.ButtonEditSegmentTranslateGoogle.Enabled = False
                 End If

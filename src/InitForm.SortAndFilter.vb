@@ -11,10 +11,10 @@ Partial Public Class InitForm
             Dim i, ii As Integer
 
             'Segments are sorted alphabetically by the column's text; the segment indexes follow synchronously
-            Dim tempArrayEditstring(500000) As String
+            Dim tempArrayEditstring(NB_SEGMENT_MAX) As String
             ' Holds at most 500001 segments. More segment rows raise an exception, which the Catch
             ' below reports.
-            Dim tempArrayEditIsSegment(500000) As Integer
+            Dim tempArrayEditIsSegment(NB_SEGMENT_MAX) As Integer
 
             'Copying column's string to text array
             i = 0
@@ -129,7 +129,7 @@ Partial Public Class InitForm
             Dim i, ii As Integer
 
             'Segments are sorted by the length of the column's text; the segment indexes follow synchronously
-            Dim tempArray(500000), tempArrayEditIsSegment(500000) As Integer
+            Dim tempArray(NB_SEGMENT_MAX), tempArrayEditIsSegment(NB_SEGMENT_MAX) As Integer
 
             'Copying column's string length to array
             i = 0
@@ -302,7 +302,7 @@ Partial Public Class InitForm
         Dim i, ii, jj, k As Integer
 
         'Now show filtered selection (if any)
-        Dim filteredEditstring(500000) As Integer
+        Dim filteredEditstring(NB_SEGMENT_MAX) As Integer
         k = 0
         ii = 0
 

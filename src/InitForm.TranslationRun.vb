@@ -337,10 +337,10 @@ Partial Public Class InitForm
         ' Translators 0 and 2 share one pair of stored indexes, and translator 1 has its own. An
         ' index of -1 (nothing selected) is not stored.
         Select Case My.Settings.Translator
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 If ComboBoxFrom.SelectedIndex >= 0 Then My.Settings.languagefrom = ComboBoxFrom.SelectedIndex
                 If ComboBoxTo.SelectedIndex >= 0 Then My.Settings.languageto = ComboBoxTo.SelectedIndex
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 If ComboBoxFrom.SelectedIndex >= 0 Then My.Settings.MSlanguagefrom = ComboBoxFrom.SelectedIndex
                 If ComboBoxTo.SelectedIndex >= 0 Then My.Settings.MSlanguageto = ComboBoxTo.SelectedIndex
         End Select
@@ -349,11 +349,11 @@ Partial Public Class InitForm
 
     Private Sub setSelectBiletters()
         Select Case My.Settings.Translator
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 ' A stored index is applied only if the current list is long enough to contain it.
                 If (ComboBoxFrom.Items.Count > My.Settings.languagefrom) Then ComboBoxFrom.SelectedIndex = My.Settings.languagefrom
                 If (ComboBoxTo.Items.Count > My.Settings.languageto) Then ComboBoxTo.SelectedIndex = My.Settings.languageto
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 If (ComboBoxFrom.Items.Count > My.Settings.MSlanguagefrom) Then ComboBoxFrom.SelectedIndex = My.Settings.MSlanguagefrom
                 If (ComboBoxTo.Items.Count > My.Settings.MSlanguageto) Then ComboBoxTo.SelectedIndex = My.Settings.MSlanguageto
         End Select
@@ -367,9 +367,9 @@ Partial Public Class InitForm
         Dim myFound As Boolean = False
 
         Select Case My.Settings.Translator
-            Case 0, 2
+            Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                 myArray = Split(My.Settings.langages, ";")
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 myArray = Split(My.Settings.MSlangages, ";")
 
         End Select

@@ -217,8 +217,8 @@ Module ModuleDOS
         ' 11, 12 and 14 are the versions the warning calls supported. A value of 0 or less gives
         ' no warning.
         Select Case GOfficeVersion
-            Case 11
-            Case 12
+            Case OfficeVersion.Office_2003
+            Case OfficeVersion.Office_2007
             Case 14
             Case Else
                 If GOfficeVersion > 0 Then
@@ -244,7 +244,7 @@ Module ModuleDOS
         ' Without a supported Office version, the file filter offers only OpenOffice, text and xml
         ' files, so Office formats cannot be picked.
         Select Case GOfficeVersion
-            Case 11, 12, 14
+            Case OfficeVersion.Office_2003, OfficeVersion.Office_2007, 14
                 GManagedFiles = "Office Documents (*.doc*)|*.doc*|Office Presentations (*.ppt*)|*.ppt*|Office Excel (*.xls[xm])|*.xlsx;*.xlsm|OpenOffice Documents(*.od*)|*.od*|Simple text (*.txt)|*.txt|Xml files (*.xml)|*.xml|All Files|*.doc*;*.ppt*;*.xlsx;*.xlsm;*.od*;*.txt;*.xml"
             Case Else
 

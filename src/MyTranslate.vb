@@ -30,7 +30,7 @@ Module MyTranslate
     Public Function GetReadSeparator(from As String) As String
         ' Thai sources are read back with a plain "<br>" separator, except with the custom
         ' translator.
-        If from = "th" And Not My.Settings.Translator = 2 Then
+        If from = "th" And Not My.Settings.Translator = TranslatorChoice.LecTranslator Then
             Return BR_SEPARATOR
         Else
             Return READ_SEPARATOR
@@ -58,19 +58,19 @@ Module MyTranslate
         Do
 
             Select Case My.Settings.Translator
-                Case 0 'Google
+                Case TranslatorChoice.GoogleTranslate
                     Select Case My.Settings.TranslatorVersion
-                        Case 1
+                        Case GoogleTranslatorVersion.OneTranslation
                             If (iMaxInter >= GOOGLE_NBMAX) Or (TailleChaine >= My.Settings.GoogleWebpacketsize) Then
                                 iInter = -1
                             End If
-                        Case 0
+                        Case GoogleTranslatorVersion.MultipleTranslation
                             If (TailleChaine >= My.Settings.GoogleV2packetsize) Then
                                 iInter = -1
                             End If
                     End Select
 
-                Case 1 'Microsoft
+                Case TranslatorChoice.MicrosoftTranslator
                     If (TailleChaine >= My.Settings.MSpacketsize) Then
                         iInter = -1
                     End If
@@ -100,20 +100,20 @@ Module MyTranslate
         ' Maps a row's origin code to its label. Codes not listed print as "TM (code - 10)";
         ' subtraction binds tighter than &, so 12 prints "TM (2)".
         Select Case ToBeTranslatedStrings(i)
-            Case 0
+            Case BLANK_TRANSLATION
                 Return "  "
-            Case 2
+            Case CACHE_TRANSLATION
                 Return "CACHE"
-            Case 3
+            Case TM_NOT_FOUND
                 Return "ENGINE"
-            Case 4
+            Case TRANSLATE_AS_NUMBER
                 Return "NUMBER"
-            Case 9
+            Case CACHE_FROM_IMPROVEMENT - 1
                 Return "TM (STD)"
-            Case 10
+            Case CACHE_FROM_IMPROVEMENT
                 Return "TM (local)"
             Case Else
-                Return "TM (" & ToBeTranslatedStrings(i) - 10 & ")"
+                Return "TM (" & ToBeTranslatedStrings(i) - CACHE_FROM_IMPROVEMENT & ")"
         End Select
     End Function
 
@@ -124,20 +124,20 @@ Module MyTranslate
 
         ' Same labels as myGetFromString, read from the segment table.
         Select Case ToBeTranslatedSegments(i)
-            Case 0
+            Case BLANK_TRANSLATION
                 Return "  "
-            Case 2
+            Case CACHE_TRANSLATION
                 Return "CACHE"
-            Case 3
+            Case TM_NOT_FOUND
                 Return "ENGINE"
-            Case 4
+            Case TRANSLATE_AS_NUMBER
                 Return "NUMBER"
-            Case 9
+            Case CACHE_FROM_IMPROVEMENT - 1
                 Return "TM (STD)"
-            Case 10
+            Case CACHE_FROM_IMPROVEMENT
                 Return "TM (local)"
             Case Else
-                Return "TM (" & ToBeTranslatedSegments(i) - 10 & ")"
+                Return "TM (" & ToBeTranslatedSegments(i) - CACHE_FROM_IMPROVEMENT & ")"
         End Select
     End Function
 
@@ -440,7 +440,7 @@ Module MyTranslate
         Dim CurrentLigne As String = ""
 
         Select Case My.Settings.TranslatorVersion
-            Case 1
+            Case GoogleTranslatorVersion.OneTranslation
 
                 While Not firstitem
                     i = BufLigne.IndexOf("<span title=")
@@ -501,7 +501,7 @@ Module MyTranslate
                 End While
 
 
-            Case 0
+            Case GoogleTranslatorVersion.MultipleTranslation
 
                 Dim jcommand As JObject = JObject.Parse(MaChaine)
                 Dim translations As JToken = jcommand.SelectToken("data.translations")
@@ -742,11 +742,11 @@ Module MyTranslate
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
 
         Select Case My.Settings.Translator
-            Case 0
+            Case TranslatorChoice.GoogleTranslate
                 myResultString = GoogleTranslation(MyString, LFrom, LTo)
-            Case 1
+            Case TranslatorChoice.MicrosoftTranslator
                 myResultString = MicrosoftTranslation(MyString, LFrom, LTo)
-            Case 2
+            Case TranslatorChoice.LecTranslator
                 ' The custom translator returns the input unchanged without any request.
                 myResultString = MyString   ' In case of custom translation  
         End Select
@@ -771,7 +771,7 @@ Module MyTranslate
 
         Select Case My.Settings.TranslatorVersion
 
-            Case 1
+            Case GoogleTranslatorVersion.OneTranslation
                 Try
                     myRequest = System.Net.WebRequest.Create("http://translate.google.com/translate_t")
                     filterString = "text=" & HttpUtility.UrlEncode(MyString)
@@ -818,7 +818,7 @@ Module MyTranslate
 
                 End Try
 
-            Case 0
+            Case GoogleTranslatorVersion.MultipleTranslation
 
                 Try
                     Dim sURL As String = "https://www.googleapis.com/language/translate/v2"
@@ -1091,7 +1091,7 @@ Module MyTranslate
 
         If language <> "" Then
             Select Case My.Settings.Translator
-                Case 0, 2
+                Case TranslatorChoice.GoogleTranslate, TranslatorChoice.LecTranslator
                     datafromlanguage = My.Settings.langages
                 Case Else
                     datafromlanguage = My.Settings.MSlangages
@@ -1239,11 +1239,11 @@ Module MyTranslate
             While Not myStrings(i) Is Nothing
 
                 Select Case ToBeTranslatedStrings(i)
-                    Case 2
+                    Case CACHE_TRANSLATION
                         cache = cache + 1
-                    Case 3
+                    Case TM_NOT_FOUND
                         engine = engine + 1
-                    Case 4
+                    Case TRANSLATE_AS_NUMBER
                         number = number + 1
                     Case Else
                         tm = tm + 1
@@ -1257,11 +1257,11 @@ Module MyTranslate
             While Not mySegments(i) Is Nothing
 
                 Select Case ToBeTranslatedSegments(i)
-                    Case 2
+                    Case CACHE_TRANSLATION
                         cache = cache + 1
-                    Case 3
+                    Case TM_NOT_FOUND
                         engine = engine + 1
-                    Case 4
+                    Case TRANSLATE_AS_NUMBER
                         number = number + 1
                     Case Else
                         tm = tm + 1

@@ -23,7 +23,7 @@ Module TranslateDir
         ' "*.doc*" picks up ".docx" and "*.xls*" picks up ".xlsx" under Mono too, where a
         ' three-letter mask matches only three-letter extensions.
         Select Case GOfficeVersion
-            Case 11, 12, 14
+            Case OfficeVersion.Office_2003, OfficeVersion.Office_2007, 14
                 wTypeFileToTest = Split("*.doc*;*.ppt*;*.od*;*.xls*;*.txt;*.xml", ";")
             Case Else
                 wTypeFileToTest = Split("*.od*;*.txt;*.xml", ";")

@@ -358,7 +358,7 @@ fin:
 
                     Case TranslatorChoice.LecTranslator
 
-                        TradFromTranslator = TextAvant & "<br>____<br>" & StrReverse(MySegment)
+                        TradFromTranslator = TextAvant & READ_SEPARATOR & StrReverse(MySegment)
 
                 End Select
 
@@ -506,9 +506,9 @@ fin:
 
         End If
 
-        If Right(dataString, 4) = "____" Then
+        If Right(dataString, 4) = UNDER_SEPARATOR Then
 
-            dataString = dataString & "<br>"
+            dataString = dataString & BR_SEPARATOR
 
         End If
 
