@@ -14,29 +14,29 @@ Partial Public Class InitForm
     ''' directions. An empty search text makes InStr return 1, so every visible row counts as a
     ''' match.
     ''' </summary>
-    Private Sub InitialTextFrom_Click(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles InitialTextFrom.KeyDown
+    Private Sub InitialTextFrom_EnterKey(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles InitialTextFrom.KeyDown
         ' find the text in datagrid
         ' not visible rows are not searched
         If e.KeyValue = Keys.Enter And e.Modifiers = Keys.None Then
             ' Enter alone searches forward from the row after the last match. InStr with
             ' CompareMethod.Binary is case-sensitive, and rows whose cell is not visible are
             ' skipped.
-            For GLigne2 As Integer = GInitialSearch + 1 To DataGridView1.Rows.Count - 1
-                If InStr(CStr(DataGridView1.Item("Initial_Text", GLigne2).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(GLigne2).Cells("Initial_Text").Visible = True Then
-                    DataGridView1.CurrentCell = DataGridView1.Rows(GLigne2).Cells("Initial_Text")
-                    DataGridView1.Rows(GLigne2).Cells("Initial_Text").Selected = True
-                    GInitialSearch = GLigne2
+            For myRowIndex As Integer = GInitialSearch + 1 To DataGridView1.Rows.Count - 1
+                If InStr(CStr(DataGridView1.Item("Initial_Text", myRowIndex).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Visible = True Then
+                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Initial_Text")
+                    DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Selected = True
+                    GInitialSearch = myRowIndex
                     Exit Sub
                 End If
             Next
 
             ' If nothing matches after the last hit, the search wraps to row 0. This pass includes
             ' the current row, so a single match is selected again rather than lost.
-            For GLigne2 As Integer = 0 To DataGridView1.Rows.Count - 1
-                If InStr(CStr(DataGridView1.Item("Initial_Text", GLigne2).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(GLigne2).Cells("Initial_Text").Visible = True Then
-                    DataGridView1.CurrentCell = DataGridView1.Rows(GLigne2).Cells("Initial_Text")
-                    DataGridView1.Rows(GLigne2).Cells("Initial_Text").Selected = True
-                    GInitialSearch = GLigne2
+            For myRowIndex As Integer = 0 To DataGridView1.Rows.Count - 1
+                If InStr(CStr(DataGridView1.Item("Initial_Text", myRowIndex).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Visible = True Then
+                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Initial_Text")
+                    DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Selected = True
+                    GInitialSearch = myRowIndex
                     Exit Sub
                 End If
             Next
@@ -46,20 +46,20 @@ Partial Public Class InitForm
         If e.KeyValue = Keys.Enter And e.Modifiers = Keys.Shift Then
             ' Shift+Enter searches backward from the row before the last match, then wraps from
             ' the last row.
-            For GLigne2 As Integer = GInitialSearch - 1 To 0 Step -1
-                If InStr(CStr(DataGridView1.Item("Initial_Text", GLigne2).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(GLigne2).Cells("Initial_Text").Visible = True Then
-                    DataGridView1.CurrentCell = DataGridView1.Rows(GLigne2).Cells("Initial_Text")
-                    DataGridView1.Rows(GLigne2).Cells("Initial_Text").Selected = True
-                    GInitialSearch = GLigne2
+            For myRowIndex As Integer = GInitialSearch - 1 To 0 Step -1
+                If InStr(CStr(DataGridView1.Item("Initial_Text", myRowIndex).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Visible = True Then
+                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Initial_Text")
+                    DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Selected = True
+                    GInitialSearch = myRowIndex
                     Exit Sub
                 End If
             Next
 
-            For GLigne2 As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
-                If InStr(CStr(DataGridView1.Item("Initial_Text", GLigne2).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(GLigne2).Cells("Initial_Text").Visible = True Then
-                    DataGridView1.CurrentCell = DataGridView1.Rows(GLigne2).Cells("Initial_Text")
-                    DataGridView1.Rows(GLigne2).Cells("Initial_Text").Selected = True
-                    GInitialSearch = GLigne2
+            For myRowIndex As Integer = DataGridView1.Rows.Count - 1 To 0 Step -1
+                If InStr(CStr(DataGridView1.Item("Initial_Text", myRowIndex).Value), InitialTextFrom.Text, CompareMethod.Binary) > 0 And DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Visible = True Then
+                    DataGridView1.CurrentCell = DataGridView1.Rows(myRowIndex).Cells("Initial_Text")
+                    DataGridView1.Rows(myRowIndex).Cells("Initial_Text").Selected = True
+                    GInitialSearch = myRowIndex
                     Exit Sub
                 End If
             Next
@@ -191,7 +191,7 @@ Suite2:
     ''' <summary>
     ''' When the Advanced page gains focus, the engine tab is selected again.
     ''' </summary>
-    Private Sub Advanced_Click(sender As System.Object, e As System.EventArgs) Handles Advanced.GotFocus
+    Private Sub Advanced_GotFocus(sender As System.Object, e As System.EventArgs) Handles Advanced.GotFocus
         TabControlTranslator.SelectTab(ComboBoxTranslator.SelectedIndex)
     End Sub
 
@@ -405,54 +405,54 @@ Suite:
     ''' These handlers are bound to Click, not CheckedChanged, so only user clicks save a setting.
     ''' Setting Checked from code saves nothing.
     ''' </summary>
-    Private Sub CheckBoxXmlPPt_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxXmlPPt.Click
+    Private Sub CheckBoxXmlPPt_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxXmlPPt.Click
         My.Settings.XMLPpt = CheckBoxXmlPPt.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxPPTTranslateComments_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateComments.Click
+    Private Sub CheckBoxPPTTranslateComments_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateComments.Click
         My.Settings.PPTTranslateComments = CheckBoxPPTTranslateComments.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxPPTTranslateCharts_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateCharts.Click
+    Private Sub CheckBoxPPTTranslateCharts_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateCharts.Click
         My.Settings.PPTTranslateCharts = CheckBoxPPTTranslateCharts.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxPPTTranslateDiagrams_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateDiagrams.Click
+    Private Sub CheckBoxPPTTranslateDiagrams_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateDiagrams.Click
         My.Settings.PPTTranslateDiagrams = CheckBoxPPTTranslateDiagrams.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxPPTTranslateSlideMasters_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateSlideMasters.Click
+    Private Sub CheckBoxPPTTranslateSlideMasters_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateSlideMasters.Click
         My.Settings.PPTTranslateSlideMasters = CheckBoxPPTTranslateSlideMasters.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxPPTTranslateSlideLayouts_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateSlideLayouts.Click
+    Private Sub CheckBoxPPTTranslateSlideLayouts_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxPPTTranslateSlideLayouts.Click
         My.Settings.PPTTranslateSlideLayouts = CheckBoxPPTTranslateSlideLayouts.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxExcelTranslateComments_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateComments.Click
+    Private Sub CheckBoxExcelTranslateComments_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateComments.Click
         My.Settings.ExcelTranslateComments = CheckBoxExcelTranslateComments.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxExcelTranslateCharts_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateCharts.Click
+    Private Sub CheckBoxExcelTranslateCharts_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateCharts.Click
         My.Settings.ExcelTranslateCharts = CheckBoxExcelTranslateCharts.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxExcelTranslateDiagrams_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateDiagrams.Click
+    Private Sub CheckBoxExcelTranslateDiagrams_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateDiagrams.Click
         My.Settings.ExcelTranslateDiagrams = CheckBoxExcelTranslateDiagrams.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxExcelTranslateDrawings_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateDrawings.Click
+    Private Sub CheckBoxExcelTranslateDrawings_Click(sender As System.Object, e As System.EventArgs) Handles CheckBoxExcelTranslateDrawings.Click
         My.Settings.ExcelTranslateDrawings = CheckBoxExcelTranslateDrawings.Checked
         My.Settings.Save()
     End Sub
-    Private Sub CheckBoxFragmentOnly_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxFragmentOnly.Click
+    Private Sub CheckBoxFragmentOnly_Click(sender As Object, e As EventArgs) Handles CheckBoxFragmentOnly.Click
         My.Settings.FragmentOnly = CheckBoxFragmentOnly.Checked
         My.Settings.Save()
         ' Changing FragmentOnly also refilters the segment grid. SaveeditString runs first.
         SaveeditString()
         FilterSegments()
     End Sub
-    Private Sub CheckBoxDocMemoryCache_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxDocMemoryCache.Click
+    Private Sub CheckBoxDocMemoryCache_Click(sender As Object, e As EventArgs) Handles CheckBoxDocMemoryCache.Click
         My.Settings.DocMemoryCache = CheckBoxDocMemoryCache.Checked
         My.Settings.Save()
     End Sub

@@ -28,7 +28,7 @@ Partial Public Class InitForm
         My.Settings.Save()
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub InitForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The prompt appears only while work is in progress. Otherwise the form closes without
         ' asking.
         If workinprogress Then

@@ -42,8 +42,8 @@ Partial Public Class InitForm
             For loop2 = 0 To UBound(ListOfLanguages)
                 bil2 = ListOfLanguages(loop2)
                 If bil1 <> bil2 Then
-                    language1 = GetLanguageFrombilleter(bil1)
-                    language2 = GetLanguageFrombilleter(bil2)
+                    language1 = GetLanguageFromBiletter(bil1)
+                    language2 = GetLanguageFromBiletter(bil2)
                     ' The per-pair manager file lists several TM files. When it is missing, the
                     ' single improvement file below is used instead.
                     textTMres = GImprovementDir & bil1 & "_to_" & bil2 & "_TMmgt.xml"
@@ -113,12 +113,10 @@ Partial Public Class InitForm
                                 ' The array is String, so the flag and both counts are stored as
                                 ' text. The flag becomes "True" or "False" and is compared back to
                                 ' True further down.
-                                Dim result2() As String = {isImproved(j), GetLanguageFrombilleter(bil1), GetLanguageFrombilleter(bil2), listlang(j), myNumberOFSegments, myNumberOfImprovements}
-                                strrow = result2
+                                strrow = {isImproved(j), GetLanguageFromBiletter(bil1), GetLanguageFromBiletter(bil2), listlang(j), myNumberOFSegments, myNumberOfImprovements}
                                 isImprovedb = True
                             Else
-                                Dim result2() As String = {isImproved(j), "", "", listlang(j), myNumberOFSegments, myNumberOfImprovements}
-                                strrow = result2
+                                strrow = {isImproved(j), "", "", listlang(j), myNumberOFSegments, myNumberOfImprovements}
                             End If
                             myCollectionCols.Add(strrow, Nothing, Nothing, Nothing)
                             j = j + 1
@@ -146,8 +144,7 @@ Partial Public Class InitForm
                                     End Select
                                 Next
                             Next
-                            Dim result3() As String = {True, GetLanguageFrombilleter(bil1), GetLanguageFrombilleter(bil2), textTMres, myNumberOFSegments, myNumberOfImprovements}
-                            strrow = result3
+                            strrow = {True, GetLanguageFromBiletter(bil1), GetLanguageFromBiletter(bil2), textTMres, myNumberOFSegments, myNumberOfImprovements}
                             myCollectionCols.Add(strrow, Nothing, Nothing, Nothing)
                         End If
                     End If
@@ -173,9 +170,7 @@ Partial Public Class InitForm
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        Dim myCellState As Integer
-        myCellState = DataGridView1.CurrentCell.ColumnIndex
-        Select Case myCellState
+        Select Case DataGridView1.CurrentCell.ColumnIndex
             Case 0
                 Dim myrowsegmentitem As Integer
                 Dim myrowsegment As Integer
@@ -222,8 +217,8 @@ Partial Public Class InitForm
                 ' The form is disabled here, and nothing in this handler enables it again.
                 Me.Enabled = False
                 Dim fromLanguage As String = MyTranslate.GetBiletterLanguage("from")
-                Dim [to] As String = MyTranslate.GetBiletterLanguage("to")
-                Dim fileLanguages As String = fromLanguage & "_to_" & [to]
+                Dim toLanguage As String = MyTranslate.GetBiletterLanguage("to")
+                Dim fileLanguages As String = fromLanguage & "_to_" & toLanguage
                 filesource = TextBox1.Text
                 Dim strsource As String = ""
                 Dim strtarget As String = ""
@@ -235,8 +230,8 @@ Partial Public Class InitForm
                 ' returns.
                 GcurRow = curRowNum
                 curRow = DataGridView1.Rows(curRowNum)
-                f.LabelEditSegmentSource.Text = GetLanguageFrombilleter(fromLanguage)
-                f.LabelEditSegmentTarget.Text = GetLanguageFrombilleter([to])
+                f.LabelEditSegmentSource.Text = GetLanguageFromBiletter(fromLanguage)
+                f.LabelEditSegmentTarget.Text = GetLanguageFromBiletter(toLanguage)
                 f.TextBoxEditSegmentSource.Text = curRow.Cells("Initial_Text").Value
                 f.TextBoxEditSegmentTarget.Text = curRow.Cells("Translated_Text").Value
                 ' GImprovementFile is left pointing at whichever file is chosen, the fallback path
@@ -285,8 +280,7 @@ Partial Public Class InitForm
                                 Finally
                                 End Try
                             End If
-                            Dim result2() As String = {textTM, pathTM}
-                            result = result2
+                            result = {textTM, pathTM}
                             ' One row is added per TM element, whether or not a match was found.
                             f.DataGridViewEditSegmentTM.Rows.Add(result)
                         Next

@@ -14,32 +14,32 @@ Partial Public Class InitForm
             Dim tempArrayEditstring(NB_SEGMENT_MAX) As String
             ' Holds at most 500001 segments. More segment rows raise an exception, which the Catch
             ' below reports.
-            Dim tempArrayEditIsSegment(NB_SEGMENT_MAX) As Integer
+            Dim tempArrayEditIndex(NB_SEGMENT_MAX) As Integer
 
             'Copying column's string to text array
             i = 0
             ii = 0
-            Dim row As Integer
-            Dim ROW_Count As DataGridViewRow
-            row = DataGridView1.Rows.Count
+            Dim rowCount As Integer
+            Dim gridRow As DataGridViewRow
+            rowCount = DataGridView1.Rows.Count
             ' Grid row i must correspond to editString(i). Only segment rows are collected; string
             ' rows are dropped here and regenerated from mySegmentsLinks afterwards. When segment
             ' rows are hidden (FragmentOnly and WasPriorityLayout), the string rows are sorted.
-            For i = 0 To (row - 1)
-                ROW_Count = DataGridView1.Rows.Item(i)
+            For i = 0 To (rowCount - 1)
+                gridRow = DataGridView1.Rows.Item(i)
                 If editIsSegment(i) Or (My.Settings.FragmentOnly And WasPriorityLayout) Then
-                    tempArrayEditstring(ii) = ROW_Count.Cells(column).Value
-                    tempArrayEditIsSegment(ii) = editString(i)
+                    tempArrayEditstring(ii) = gridRow.Cells(column).Value
+                    tempArrayEditIndex(ii) = editString(i)
                     ii = ii + 1
                 End If
             Next
 
-            Dim ArrayCount, x1, x2, y1, y2, x3, y3 As Integer
+            Dim ArrayCount, x1, x2, y2, x3, y3 As Integer
             Dim Temp As String
             ArrayCount = ii
             Dim TempInt As Integer
 
-            'bubble sort, sort both arrays tempArrayEditstring & tempArrayEditIsSegment by the column
+            'bubble sort, sort both arrays tempArrayEditstring & tempArrayEditIndex by the column
             If direction = "asc" Then
                 For x1 = 0 To ArrayCount - 1
                     ' After pass x1 the last x1+1 entries are final. The -2 keeps x3+1 inside the
@@ -53,9 +53,9 @@ Partial Public Class InitForm
                             tempArrayEditstring(x3 + 1) = Temp
                             ' The segment index is swapped in step with its text so the pair stays
                             ' together.
-                            TempInt = tempArrayEditIsSegment(x3)
-                            tempArrayEditIsSegment(x3) = tempArrayEditIsSegment(x3 + 1)
-                            tempArrayEditIsSegment(x3 + 1) = TempInt
+                            TempInt = tempArrayEditIndex(x3)
+                            tempArrayEditIndex(x3) = tempArrayEditIndex(x3 + 1)
+                            tempArrayEditIndex(x3 + 1) = TempInt
                         End If
                     Next
                 Next
@@ -69,35 +69,35 @@ Partial Public Class InitForm
                             tempArrayEditstring(y3) = tempArrayEditstring(y3 + 1)
                             tempArrayEditstring(y3 + 1) = Temp
 
-                            TempInt = tempArrayEditIsSegment(y3)
-                            tempArrayEditIsSegment(y3) = tempArrayEditIsSegment(y3 + 1)
-                            tempArrayEditIsSegment(y3 + 1) = TempInt
+                            TempInt = tempArrayEditIndex(y3)
+                            tempArrayEditIndex(y3) = tempArrayEditIndex(y3 + 1)
+                            tempArrayEditIndex(y3 + 1) = TempInt
                         End If
                     Next
                 Next
             End If
 
-            'Now repopulate editIsSegment & editString from tempArrayEditIsSegment
+            'Now repopulate editIsSegment & editString from tempArrayEditIndex
             'reconstruct edit_string and _is_segment so that strings and segments are in alphabetical order.
             'init ii to 0.
             ii = 0
             Dim jjj As Integer
             For i = 0 To (ArrayCount - 1)
                 If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
-                    editString(ii) = tempArrayEditIsSegment(i)
+                    editString(ii) = tempArrayEditIndex(i)
                     editIsSegment(ii) = True
                     ii = ii + 1
                 Else
                     ' Segment rows are hidden: the sorted entries are the strings themselves.
-                    editString(ii) = tempArrayEditIsSegment(i)
+                    editString(ii) = tempArrayEditIndex(i)
                     editIsSegment(ii) = False
                     ii = ii + 1
                     Continue For
                 End If
 
                 'Now we add the strings from this segment.
-                x1 = mySegmentsLinks(tempArrayEditIsSegment(i))(0)
-                y2 = mySegmentsLinks(tempArrayEditIsSegment(i))(1)
+                x1 = mySegmentsLinks(tempArrayEditIndex(i))(0)
+                y2 = mySegmentsLinks(tempArrayEditIndex(i))(1)
                 ' mySegmentsLinks(k) gives the first and last string index, inclusive: a segment 7
                 ' with links (3,5) yields rows 7, 3, 4, 5.
                 For jjj = x1 To y2
@@ -129,28 +129,28 @@ Partial Public Class InitForm
             Dim i, ii As Integer
 
             'Segments are sorted by the length of the column's text; the segment indexes follow synchronously
-            Dim tempArray(NB_SEGMENT_MAX), tempArrayEditIsSegment(NB_SEGMENT_MAX) As Integer
+            Dim tempArray(NB_SEGMENT_MAX), tempArrayEditIndex(NB_SEGMENT_MAX) As Integer
 
             'Copying column's string length to array
             i = 0
             ii = 0
-            Dim row As Integer
-            Dim ROW_Count As DataGridViewRow
-            row = DataGridView1.Rows.Count
-            For i = 0 To (row - 1)
-                ROW_Count = DataGridView1.Rows.Item(i)
+            Dim rowCount As Integer
+            Dim gridRow As DataGridViewRow
+            rowCount = DataGridView1.Rows.Count
+            For i = 0 To (rowCount - 1)
+                gridRow = DataGridView1.Rows.Item(i)
                 If editIsSegment(i) = True Or (My.Settings.FragmentOnly And WasPriorityLayout) Then
                     ' Len of an empty cell (Nothing) is 0, so empty cells sort as shortest.
-                    tempArray(ii) = Len(ROW_Count.Cells(column).Value) 'Length
-                    tempArrayEditIsSegment(ii) = editString(i)
+                    tempArray(ii) = Len(gridRow.Cells(column).Value) 'Length
+                    tempArrayEditIndex(ii) = editString(i)
                     ii = ii + 1
                 End If
             Next
 
-            Dim ArrayCount, x1, x2, y1, y2, x3, y3, Temp As Integer
+            Dim ArrayCount, x1, x2, y2, x3, y3, Temp As Integer
             ArrayCount = ii
 
-            'bubble sort, sort both arrays tempArray & tempArrayEditIsSegment by the column's length
+            'bubble sort, sort both arrays tempArray & tempArrayEditIndex by the column's length
             If direction = "asc" Then
 
                 For x1 = 0 To ArrayCount - 1
@@ -160,9 +160,9 @@ Partial Public Class InitForm
                             Temp = tempArray(x3)
                             tempArray(x3) = tempArray(x3 + 1)
                             tempArray(x3 + 1) = Temp
-                            Temp = tempArrayEditIsSegment(x3)
-                            tempArrayEditIsSegment(x3) = tempArrayEditIsSegment(x3 + 1)
-                            tempArrayEditIsSegment(x3 + 1) = Temp
+                            Temp = tempArrayEditIndex(x3)
+                            tempArrayEditIndex(x3) = tempArrayEditIndex(x3 + 1)
+                            tempArrayEditIndex(x3 + 1) = Temp
                         End If
                     Next
                 Next
@@ -177,35 +177,35 @@ Partial Public Class InitForm
                             tempArray(y3 + 1) = Temp
 
 
-                            Temp = tempArrayEditIsSegment(y3)
-                            tempArrayEditIsSegment(y3) = tempArrayEditIsSegment(y3 + 1)
-                            tempArrayEditIsSegment(y3 + 1) = Temp
+                            Temp = tempArrayEditIndex(y3)
+                            tempArrayEditIndex(y3) = tempArrayEditIndex(y3 + 1)
+                            tempArrayEditIndex(y3 + 1) = Temp
                         End If
                     Next
                 Next
             End If
 
-            'Now repopulate editIsSegment & editString from tempArrayEditIsSegment
+            'Now repopulate editIsSegment & editString from tempArrayEditIndex
             ' reconstruct edit_string and _is_segment so that strings and segments are in length order.
             'init ii to 0.
             ii = 0
-            Dim j, y As Integer
+            Dim j As Integer
             For i = 0 To (ArrayCount - 1)
                 If (Not My.Settings.FragmentOnly) Or (Not WasPriorityLayout) Then
-                    editString(ii) = tempArrayEditIsSegment(i)
+                    editString(ii) = tempArrayEditIndex(i)
                     editIsSegment(ii) = True
                     ii = ii + 1
                 Else
                     ' Segment rows are hidden: the sorted entries are the strings themselves.
-                    editString(ii) = tempArrayEditIsSegment(i)
+                    editString(ii) = tempArrayEditIndex(i)
                     editIsSegment(ii) = False
                     ii = ii + 1
                     Continue For
                 End If
 
                 'Now we add the strings from this segment.
-                x1 = mySegmentsLinks(tempArrayEditIsSegment(i))(0)
-                y2 = mySegmentsLinks(tempArrayEditIsSegment(i))(1)
+                x1 = mySegmentsLinks(tempArrayEditIndex(i))(0)
+                y2 = mySegmentsLinks(tempArrayEditIndex(i))(1)
                 For j = x1 To y2
                     editString(ii) = j
                     editIsSegment(ii) = False

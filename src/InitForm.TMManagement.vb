@@ -108,7 +108,7 @@ Partial Public Class InitForm
     ''' curRow must be at least 1. The row is removed and reinserted one place higher, keeping its
     ''' cell values and check state.
     ''' </summary>
-    Private Sub ActivateButtonTMUp(ByVal curRow As Integer)
+    Private Sub MoveTMRowUp(ByVal curRow As Integer)
         Dim row As DataGridViewRow = Me.DataGridViewTM.Rows(curRow)
         Me.DataGridViewTM.Rows.Remove(row)
         Me.DataGridViewTM.Rows.Insert(curRow - 1, row)
@@ -118,7 +118,7 @@ Partial Public Class InitForm
         If DataGridViewTM.Rows.Count > 1 Then
             Dim curRow As Integer = Me.DataGridViewTM.CurrentCell.RowIndex
             If curRow > 0 Then
-                ActivateButtonTMUp(curRow)
+                MoveTMRowUp(curRow)
                 ' The current cell follows the moved row, so repeated clicks keep moving the same
                 ' memory.
                 Me.DataGridViewTM.CurrentCell = Me.DataGridViewTM.Rows(curRow - 1).Cells(0)
@@ -132,7 +132,7 @@ Partial Public Class InitForm
             If Me.DataGridViewTM.Rows.Count - 1 <> curRow Then
                 ' Moving down reuses the up move on the row below. With rows A, B, C and B current
                 ' (index 1), C moves to index 1 and B ends at index 2.
-                ActivateButtonTMUp(curRow + 1)
+                MoveTMRowUp(curRow + 1)
                 Me.DataGridViewTM.CurrentCell = Me.DataGridViewTM.Rows(curRow + 1).Cells(0)
             End If
         End If

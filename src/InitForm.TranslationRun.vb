@@ -14,7 +14,6 @@ Partial Public Class InitForm
     Private Sub DisplayImprovementList()
         Dim cellule As New DataGridViewComboBoxCell
         Dim row As DataGridViewRow
-        Dim Colors As Color
         Dim myArray() As String
         DataGridView1.Rows.Clear()
 
@@ -359,7 +358,7 @@ Partial Public Class InitForm
         End Select
     End Sub
 
-    Private Function GetLanguageFrombilleter(ByVal biletter As String) As Object
+    Private Function GetLanguageFromBiletter(ByVal biletter As String) As Object
         Dim myResult As Object = "Unknown"
         Dim i As Integer = 0
         Dim myArray As String() = Nothing

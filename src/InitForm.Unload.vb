@@ -39,13 +39,13 @@ Partial Public Class InitForm
     ''' Runs on FormClosing, before the window closes. The parameter is typed as plain EventArgs, so
     ''' this handler cannot cancel the close and the shutdown always goes ahead.
     ''' </summary>
-    Private Sub Form1_Unload(sender As Object, e As System.EventArgs) Handles Me.FormClosing
+    Private Sub InitForm_Unload(sender As Object, e As System.EventArgs) Handles Me.FormClosing
 
         'Shut down the application gracefully:
         On Error Resume Next
         ' On Error Resume Next skips any failure here, such as a Nothing reference or an
         ' application that has already exited, so the quit call below still runs.
-        WordFileTranslator.pptxmlApp.quit()
+        WordFileTranslator.wordApp.quit()
         ' An error here is skipped too, so closing the window never stops on a failed quit.
         PowerPointTranslator.pptApp.quit()
 

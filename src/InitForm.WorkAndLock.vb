@@ -108,7 +108,6 @@ Partial Public Class InitForm
     End Sub
 
     Private Sub ButtonResumeWork_Click(sender As System.Object, e As System.EventArgs) Handles ButtonResumeWork.Click
-        Dim cLanguage As String
 
         If FileExists(GetSaveWorkFileFromFile(TextBox1.Text)) Then
             ' Declining here exits before myDisableObjects, so there is nothing to re-enable.
@@ -120,8 +119,7 @@ Partial Public Class InitForm
 
                 ' The last three characters, lower-cased, become the translation type; "notes.ENG"
                 ' gives "eng". Names shorter than three characters make Mid throw.
-                cLanguage = (LCase(Mid(ModuleDOS.GLastFileName, Len(ModuleDOS.GLastFileName) - 2, 3)))
-                ModuleDOS.GTypeTranslation = cLanguage
+                ModuleDOS.GTypeTranslation = LCase(Mid(ModuleDOS.GLastFileName, Len(ModuleDOS.GLastFileName) - 2, 3))
                 ModuleDOS.GLastCouple = MyTranslate.GetBiletterLanguage("from") & "_to_" & MyTranslate.GetBiletterLanguage("to")
 
                 ' The layout saved with the work is restored and persisted, so the settings match
@@ -266,12 +264,12 @@ Partial Public Class InitForm
     End Sub
 
     Private Sub ButtonConsent_Click(sender As System.Object, e As System.EventArgs) Handles ButtonConsent.Click
-        Dim myProcess2 As New Process
+        Dim myProcess As New Process
         ' The URL is opened through the shell's default handler. Dispose releases only this
         ' handle; the browser keeps running.
-        myProcess2.StartInfo.FileName = My.Settings.MSConsentURL
-        myProcess2.Start()
-        myProcess2.Dispose()
+        myProcess.StartInfo.FileName = My.Settings.MSConsentURL
+        myProcess.Start()
+        myProcess.Dispose()
     End Sub
 
     Private Sub XmlParamValidate_Click(sender As System.Object, e As System.EventArgs) Handles XmlParamValidate.Click

@@ -354,7 +354,7 @@ Module ModuleDOS
                         End If
                         ' Quit Word and Ppt servers
                         On Error Resume Next
-                        WordFileTranslator.pptxmlApp.quit()
+                        WordFileTranslator.wordApp.quit()
                         PowerPointTranslator.pptApp.quit()
 
                     Else

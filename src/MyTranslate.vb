@@ -1670,7 +1670,7 @@ Module MyTranslate
     ''' </summary>
     Public Sub SetPersistantImprovements(ByVal FileToTranslate As String, ByVal myAs As String)
 
-        Dim myPreviousImprovementFile As String
+        Dim myLanguageName As String
         Dim i, j As Integer
         Dim found As Boolean
 
@@ -1735,9 +1735,9 @@ Module MyTranslate
                         ' or not the save succeeded.
                         found = False
                         While i < myInitForm.ComboBoxSourceLanguage.Items.Count And Not found
-                            myPreviousImprovementFile = myInitForm.ComboBoxSourceLanguage.Items(i)
+                            myLanguageName = myInitForm.ComboBoxSourceLanguage.Items(i)
 
-                            If myInitForm.ComboBoxFrom.Text = myPreviousImprovementFile Then
+                            If myInitForm.ComboBoxFrom.Text = myLanguageName Then
                                 myInitForm.ComboBoxSourceLanguage.SelectedIndex = i
                                 found = True
                             End If
@@ -1747,9 +1747,9 @@ Module MyTranslate
                         i = 0
                         found = False
                         While i < myInitForm.ComboBoxTargetLanguage.Items.Count And Not found
-                            myPreviousImprovementFile = myInitForm.ComboBoxTargetLanguage.Items(i)
+                            myLanguageName = myInitForm.ComboBoxTargetLanguage.Items(i)
 
-                            If myInitForm.ComboBoxTo.Text = myPreviousImprovementFile Then
+                            If myInitForm.ComboBoxTo.Text = myLanguageName Then
                                 myInitForm.ComboBoxTargetLanguage.SelectedIndex = i
                                 found = True
                             End If
@@ -2142,7 +2142,7 @@ Module MyTranslate
         ' Clears all tables, then restores a work file written by SaveImprovementWork. If the file
         ' cannot be read it reports the error and returns False, and the tables may be partly
         ' filled.
-        Dim siTend, sfTend, siObj, sfObj, siSave, sfSave As Integer
+        Dim iSegment, iFrAuto, iFr, iFrSaveTo, iFrFrom, iFrImp As Integer
         Dim indextab(1) As Integer
         Dim mynodes As XmlNodeList
 
@@ -2161,13 +2161,13 @@ Module MyTranslate
 
             mynodes = xmlDoc.DocumentElement.GetElementsByTagName("segment")
 
-            siTend = 0
-            siObj = 0
-            siSave = 0
+            iSegment = 0
+            iFr = 0
+            iFrFrom = 0
 
-            sfTend = 0
-            sfObj = 0
-            sfSave = 0
+            iFrAuto = 0
+            iFrSaveTo = 0
+            iFrImp = 0
 
             ' Each sentence element kind has its own running counter from 0, while "d" and "f"
             ' restore the saved indices. The two agree only when the saved segments covered
@@ -2176,41 +2176,41 @@ Module MyTranslate
                 For Each myElement In myxn.ChildNodes
                     Select Case myElement.LocalName
                         Case "i"
-                            mySegments(siTend) = Trim(myElement.InnerText)
+                            mySegments(iSegment) = Trim(myElement.InnerText)
                         Case "d"
                             indextab(0) = myElement.InnerText
                         Case "f"
                             ' "d" must come before "f", because the link is built when "f" is
                             ' read.
                             indextab(1) = myElement.InnerText
-                            mySegmentsLinks(siTend) = {indextab(0), indextab(1)}
+                            mySegmentsLinks(iSegment) = {indextab(0), indextab(1)}
                         Case "fr"
-                            myStrings(siObj) = Trim(myElement.InnerText)
-                            siObj += 1
+                            myStrings(iFr) = Trim(myElement.InnerText)
+                            iFr += 1
                         Case "segauto"
-                            ResultSegments(siTend) = Trim(myElement.InnerText)
+                            ResultSegments(iSegment) = Trim(myElement.InnerText)
                         Case "frauto"
-                            ResultStrings(sfTend) = Trim(myElement.InnerText)
-                            sfTend += 1
+                            ResultStrings(iFrAuto) = Trim(myElement.InnerText)
+                            iFrAuto += 1
                         Case "segimp"
-                            fSegment(siTend) = Trim(myElement.InnerText)
+                            fSegment(iSegment) = Trim(myElement.InnerText)
                         Case "frimp"
-                            fString(sfSave) = Trim(myElement.InnerText)
-                            sfSave += 1
+                            fString(iFrImp) = Trim(myElement.InnerText)
+                            iFrImp += 1
                         Case "segsaveto"
-                            fSegmentSaveTo(siTend) = myElement.InnerText
+                            fSegmentSaveTo(iSegment) = myElement.InnerText
                         Case "frsaveto"
-                            fStringSaveTo(sfObj) = myElement.InnerText
-                            sfObj += 1
+                            fStringSaveTo(iFrSaveTo) = myElement.InnerText
+                            iFrSaveTo += 1
                         Case "segfrom"
-                            ToBeTranslatedSegments(siTend) = myElement.InnerText
+                            ToBeTranslatedSegments(iSegment) = myElement.InnerText
                         Case "frfrom"
-                            ToBeTranslatedStrings(siSave) = myElement.InnerText
-                            siSave += 1
+                            ToBeTranslatedStrings(iFrFrom) = myElement.InnerText
+                            iFrFrom += 1
                         Case Else
                     End Select
                 Next
-                siTend += 1
+                iSegment += 1
             Next
 
         Catch ex As Exception

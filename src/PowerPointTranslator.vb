@@ -45,7 +45,7 @@ Module PowerPointTranslator
 
         Dim MyShapeType As Integer
         Dim MyShapeHasTextFrame As Boolean
-        Dim MyRow As Object
+        Dim MyTable As Object
 
         Dim MyNbColumns As Integer
         Dim MyNbRows As Integer
@@ -122,15 +122,15 @@ Module PowerPointTranslator
                 MyNbColumns = MyShape.Table.Columns.Count
 
                 iP = 1
-                MyRow = MyShape.Table
+                MyTable = MyShape.Table
                 For ir = 1 To MyNbRows
                     For ic = 1 To MyNbColumns
-                        oShp = MyRow.Cell(ir, ic).Shape
+                        oShp = MyTable.Cell(ir, ic).Shape
                         TranslateShape(oShp, iMax)
                         iP = iP + 1
                     Next ic
                 Next ir
-                MyRow = Nothing
+                MyTable = Nothing
             Case MsoShapeType.msoGroup
                 'MsoShapeTypeGroup
 
@@ -220,9 +220,7 @@ Module PowerPointTranslator
                             If i = 1 Then S = Mid(S, 3, Len(S) - 1)
                             ' Save result for Cross Tables
                             If Not GImprovement Then
-                                Dim myTextToTranslate As String
-                                myTextToTranslate = myGetFromString(C + NbParas - 1)
-                                Dim MyResult As String() = {SHT, S, myTextToTranslate}
+                                Dim MyResult As String() = {SHT, S, myGetFromString(C + NbParas - 1)}
                                 If previousCRCount = 0 Or myNb = NbParas Then
                                     GPpt2003result.Add(MyResult)
                                 Else
@@ -241,9 +239,7 @@ Module PowerPointTranslator
                         If MyShape.TextFrame.TextRange.Text <> "" Then
 
                             If Not GImprovement Then
-                                Dim myTextToTranslate As String
-                                myTextToTranslate = myGetFromString(k)
-                                Dim MyResult As String() = {MyShape.TextFrame.TextRange.Text, tString(k), myTextToTranslate}
+                                Dim MyResult As String() = {MyShape.TextFrame.TextRange.Text, tString(k), myGetFromString(k)}
 
                                 GPpt2003result.Add(MyResult)
                             End If
@@ -260,9 +256,7 @@ Module PowerPointTranslator
                 ' Insert WORDART
                 If Not GImprovement Then
 
-                    Dim myTextToTranslate As String
-                    myTextToTranslate = myGetFromString(k)
-                    Dim MyResult As String() = {MyShape.TextEffect.Text, tString(k), myTextToTranslate}
+                    Dim MyResult As String() = {MyShape.TextEffect.Text, tString(k), myGetFromString(k)}
                     GPpt2003result.Add(MyResult)
                 End If
                 MyShape.TextEffect.Text = tString(k)
@@ -571,7 +565,6 @@ Module PowerPointTranslator
                 iShapes = 1
                 pptApp.ActivePresentation.Slides(iSlides).Select()
                 Do While iShapes <= NumShapes
-                    Dim myShape As Object = pptApp.ActivePresentation.Slides(iSlides).Shapes(iShapes)
                     pptApp.ActivePresentation.Slides(iSlides).Shapes(iShapes).Select()
                     TranslateShape(pptApp.ActivePresentation.Slides(iSlides).Shapes(iShapes), iPres)
 

@@ -6,25 +6,25 @@ Module TextFileTranslator
 
             Dim MyRowData As String
 
-            Dim xmlR As New IO.StreamReader(FileToTranslate)
+            Dim myReader As New IO.StreamReader(FileToTranslate)
 
             Dim myDocument As New System.Xml.XmlDocument
 
             Dim node As System.Xml.XmlElement
-            Dim myCData As System.Xml.XmlText
+            Dim myText As System.Xml.XmlText
 
             myDocument.LoadXml("<document></document>")
 
             Do
 
-                MyRowData = xmlR.ReadLine()
+                MyRowData = myReader.ReadLine()
 
                 Try
 
                     node = myDocument.CreateElement("text")
-                    myCData = myDocument.CreateTextNode(MyRowData)
+                    myText = myDocument.CreateTextNode(MyRowData)
                     myDocument.DocumentElement.AppendChild(node)
-                    myDocument.DocumentElement.LastChild.AppendChild(myCData)
+                    myDocument.DocumentElement.LastChild.AppendChild(myText)
 
                 Catch ex As Exception
 
@@ -36,7 +36,7 @@ Module TextFileTranslator
 
             myDocument.Save(MyXmlFile)
 
-            xmlR.Close()
+            myReader.Close()
 
         Catch ex As Exception
 

@@ -1,6 +1,6 @@
 Module WordFileTranslator
 
-    Public pptxmlApp As Object
+    Public wordApp As Object
     Public Sub MyWordTranslation(ByVal FileToTranslate As String, Optional ByVal Improve As Boolean = False)
 
         Dim nbSourceField As Integer
@@ -36,13 +36,13 @@ Module WordFileTranslator
 
 Opening:
 
-        If IsNothing(pptxmlApp) Then
+        If IsNothing(wordApp) Then
 
             Try
 
                 ' creation de l'objet Word.Application
 
-                pptxmlApp = CreateObject("Word.Application")
+                wordApp = CreateObject("Word.Application")
 
             Catch ex As Exception
 
@@ -66,7 +66,7 @@ Opening:
             End If
 
             Dim oDocuments As Object
-            oDocuments = pptxmlApp.Documents
+            oDocuments = wordApp.Documents
 
             sourceDoc = oDocuments.Open(FileToTranslate)
 
@@ -84,13 +84,13 @@ Opening:
 
             Try
 
-                pptxmlApp.Quit()
+                wordApp.Quit()
 
             Catch
 
             End Try
 
-            pptxmlApp = Nothing
+            wordApp = Nothing
 
             GoTo Opening
 
@@ -98,15 +98,15 @@ Opening:
 
         Try
 
-            pptxmlApp.Visible = False
+            wordApp.Visible = False
 
-            pptxmlApp.DisplayAlerts = False
+            wordApp.DisplayAlerts = False
 
             ' Filtre
             Select Case GOfficeVersion
 
                 Case OfficeVersion.Office_2003
-                    pptxmlApp.ActiveDocument.SaveAs(FileName:=wMyXmlFile, FileFormat:=11, _
+                    wordApp.ActiveDocument.SaveAs(FileName:=wMyXmlFile, FileFormat:=11, _
                         LockComments:=False, Password:="", AddToRecentFiles:=True, _
                         WritePassword:="", ReadOnlyRecommended:=False, _
                         EmbedTrueTypeFonts:=False, SaveNativePictureFormat:=False, _
@@ -114,7 +114,7 @@ Opening:
 
                 Case OfficeVersion.Office_XP, OfficeVersion.Office_2007
 
-                    pptxmlApp.ActiveDocument.SaveAs(FileName:=wMyXmlFile, FileFormat:=19, _
+                    wordApp.ActiveDocument.SaveAs(FileName:=wMyXmlFile, FileFormat:=19, _
                         LockComments:=False, Password:="", AddToRecentFiles:=True, _
                         WritePassword:="", ReadOnlyRecommended:=False, _
                         EmbedTrueTypeFonts:=False, SaveNativePictureFormat:=False, _
@@ -122,7 +122,7 @@ Opening:
 
             End Select
 
-            pptxmlApp.ActiveDocument.Close(SaveChanges:=False)
+            wordApp.ActiveDocument.Close(SaveChanges:=False)
 
             sourceDoc = Nothing
 
@@ -165,7 +165,7 @@ Opening:
             mySetXmlStrings(wMyXmlFile, wMyTranslatedXmlFile, SEGMENTS_TAGS, FRAGMENTS_TAGS, 0, 0, Improve)
 
             Dim oDocuments As Object
-            oDocuments = pptxmlApp.Documents
+            oDocuments = wordApp.Documents
 
             sourceDoc = oDocuments.Open(wMyTranslatedXmlFile)
 
@@ -173,7 +173,7 @@ Opening:
             Select Case GOfficeVersion
 
                 Case OfficeVersion.Office_2003
-                    pptxmlApp.ActiveDocument.SaveAs(FileName:=FinalDocumentTarget, _
+                    wordApp.ActiveDocument.SaveAs(FileName:=FinalDocumentTarget, _
                         FileFormat:=0, LockComments:=False, Password:="", _
                         AddToRecentFiles:=True, WritePassword:="", _
                         ReadOnlyRecommended:=False, EmbedTrueTypeFonts:=False, _
@@ -182,7 +182,7 @@ Opening:
 
                 Case OfficeVersion.Office_XP, OfficeVersion.Office_2007
 
-                    pptxmlApp.ActiveDocument.SaveAs(FileName:=FinalDocumentTarget, _
+                    wordApp.ActiveDocument.SaveAs(FileName:=FinalDocumentTarget, _
                         FileFormat:=12, LockComments:=False, Password:="", _
                         AddToRecentFiles:=True, WritePassword:="", _
                         ReadOnlyRecommended:=False, EmbedTrueTypeFonts:=False, _
@@ -191,7 +191,7 @@ Opening:
 
             End Select
 
-            pptxmlApp.ActiveDocument.Close(SaveChanges:=False)
+            wordApp.ActiveDocument.Close(SaveChanges:=False)
 
             sourceDoc = Nothing
 
@@ -220,11 +220,11 @@ fin_err:
 
 fin_close:
 
-        If Not pptxmlApp Is Nothing Then
+        If Not wordApp Is Nothing Then
 
             Try
 
-                pptxmlApp.ActiveDocument.Close(SaveChanges:=False)
+                wordApp.ActiveDocument.Close(SaveChanges:=False)
 
             Catch ex As Exception
 
