@@ -274,8 +274,8 @@ myErr:
         My.Settings.Save()
 
         ' reorder combobox
-        Dim From As String = GetBiletterLanguage("from")
-        Dim _To As String = GetBiletterLanguage("to")
+        Dim sourceLanguage As String = GetBiletterLanguage("from")
+        Dim targetLanguage As String = GetBiletterLanguage("to")
 
         Dim i As Integer
         Dim mySplitValue As String()
@@ -310,11 +310,11 @@ myErr:
         ' Both combos hold the same UBound items, so the same index is valid for each. If several
         ' entries map to the same code, the last one wins.
         While i < UBound(mySplitValue)
-            If GetBiletterFromLanguage(ComboBoxFrom.Items(i)) = From Then
+            If GetBiletterFromLanguage(ComboBoxFrom.Items(i)) = sourceLanguage Then
                 ComboBoxFrom.SelectedIndex = i
                 myFromfound = True
             End If
-            If GetBiletterFromLanguage(ComboBoxTo.Items(i)) = _To Then
+            If GetBiletterFromLanguage(ComboBoxTo.Items(i)) = targetLanguage Then
                 ComboBoxTo.SelectedIndex = i
                 myTofound = True
             End If

@@ -13,7 +13,7 @@ Partial Public NotInheritable Class SplashScreen1
             ApplicationTitle.Text = My.Application.Info.Title
         Else
             ' Without a title, the assembly name is used. GetFileNameWithoutExtension drops
-            ' everything after the last dot, so a name like "JalvaRio" would show as "Doc".
+            ' everything after the last dot, so a name like "JalvaRio.Doc" would show as "JalvaRio".
             ApplicationTitle.Text = IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
         End If
 
